@@ -5,7 +5,7 @@ using DevExpress.XtraEditors;
 using DevExpress.Utils;
 using DevExpress.XtraEditors.Repository;
 using System.Threading;
-using u;
+using App.Strings;
 namespace SplashScreen
 {
     public partial class SplashForm : SplashFormBase
@@ -140,7 +140,7 @@ namespace SplashScreen
         {
             progressMaximum = 24;
             InitializeComponent();
-            logoPicture.EditValue = ImageLoader.Load(("ResourceLoad.jpg"));
+            logoPicture.EditValue = ResourceImages.LoadBitmapResource(("ResourceLoad.jpg"));
             Text = string.Format("ResourceLoad");
             messageLabel.Text = string.Format("대용량 데이터 전체를 내려받고 있으니 잠시만 기다려주세요.");
             pictureEdit8.Visible = false;

@@ -24,7 +24,7 @@ Namespace Navigation
             ' so the four groups are covered by spans of 15, 20, 26 and 4 points (30 to 45, 50 to
             ' 70, 70 to 96, 96 to 100). Keep any new report between its neighbours so the sequence
             ' stays ascending.
-            Trace.ReportProgress(30)
+            SplashScreen.SplashForm.SetProgressValue(30)
 
             ' Nine items, each with a single page object. Five of them pass the extra True
             ' argument and four do not.
@@ -41,37 +41,37 @@ Namespace Navigation
             })
 
             ' Section1 is fully built at this point, including its nine items and their pages.
-            Trace.ReportProgress(45)
+            SplashScreen.SplashForm.SetProgressValue(45)
 
             ' Follows the 45 report with no work between them, so the value jumps from 45 to 50
             ' before the second group starts.
-            Trace.ReportProgress(50)
+            SplashScreen.SplashForm.SetProgressValue(50)
 
             ' The handler arrays here mix NavEntry objects with page classes such as
             ' Group2Item1Page5, so both kinds are accepted in one list. Each handler goes to its
             ' item in the order it is written.
             Dim Module01 As New NavGroup(EncodedStringTable.ReadText20(), EncodedStringTable.ReadText21(), New NavItem() {
                 New NavItem(EncodedStringTable.ReadText22(), EncodedStringTable.ReadTextAt7466Len0(), True, New NavHandler() {
-                    New NavEntry(EncodedStringTable.ReadText23(), IconLoader.LoadIcon(EncodedStringTable.ReadText24()), New Control() {
+                    New NavEntry(EncodedStringTable.ReadText23(), ResourceImages.LoadIconResource(EncodedStringTable.ReadText24()), New Control() {
                         NavControlFactory.CreateControl(New Group2Item1Entry1Widget1()),
                         NavControlFactory.CreateControl(New Group2Item1Entry1Widget2()),
                         NavControlFactory.CreateControl(New Group2Item1Entry1Widget3()),
                         NavControlFactory.CreateControl(New Group2Item1Entry1Widget4())
                     }),
-                    New NavEntry(EncodedStringTable.ReadText25(), IconLoader.LoadIcon(EncodedStringTable.ReadText24()), New Control() {
+                    New NavEntry(EncodedStringTable.ReadText25(), ResourceImages.LoadIconResource(EncodedStringTable.ReadText24()), New Control() {
                         NavControlFactory.CreateControl(New Group2Item1Entry2Widget1()),
                         NavControlFactory.CreateControl(New Group2Item1Entry2Widget2()),
                         NavControlFactory.CreateControl(New Group2Item1Entry2Widget3()),
                         NavControlFactory.CreateControl(New Group2Item1Entry2Widget4()),
                         NavControlFactory.CreateControl(New Group2Item1Entry2Widget5())
                     }),
-                    New NavEntry(EncodedStringTable.ReadText26(), IconLoader.LoadIcon(EncodedStringTable.ReadText24()), New Control() {
+                    New NavEntry(EncodedStringTable.ReadText26(), ResourceImages.LoadIconResource(EncodedStringTable.ReadText24()), New Control() {
                         NavControlFactory.CreateControl(New Group2Item1Entry3Widget1()),
                         NavControlFactory.CreateControl(New Group2Item1Entry3Widget2()),
                         NavControlFactory.CreateControl(New Group2Item1Entry3Widget3()),
                         NavControlFactory.CreateControl(New Group2Item1Entry3Widget4())
                     }),
-                    New NavEntry(EncodedStringTable.ReadText27(), IconLoader.LoadIcon(EncodedStringTable.ReadText24()), New Control() {
+                    New NavEntry(EncodedStringTable.ReadText27(), ResourceImages.LoadIconResource(EncodedStringTable.ReadText24()), New Control() {
                         NavControlFactory.CreateControl(New Group2Item1Entry4Widget1()),
                         NavControlFactory.CreateControl(New Group2Item1Entry4Widget2()),
                         NavControlFactory.CreateControl(New Group2Item1Entry4Widget3()),
@@ -79,7 +79,7 @@ Namespace Navigation
                         NavControlFactory.CreateControl(New Group2Item1Entry4Widget5())
                     }),
                     New Group2Item1Page5(),
-                    New NavEntry(EncodedStringTable.ReadText28(), IconLoader.LoadIcon(EncodedStringTable.ReadText29()), New Control() {
+                    New NavEntry(EncodedStringTable.ReadText28(), ResourceImages.LoadIconResource(EncodedStringTable.ReadText29()), New Control() {
                         NavControlFactory.CreateControl(New Group2Item1Entry6Widget1()),
                         NavControlFactory.CreateControl(New Group2Item1Entry6Widget2()),
                         NavControlFactory.CreateControl(New Group2Item1Entry6Widget3()),
@@ -88,7 +88,7 @@ Namespace Navigation
                 }),
                 New Group2Item2(),
                 New NavItem(EncodedStringTable.ReadText30(), EncodedStringTable.ReadTextAt7466Len0(), True, New NavHandler() {
-                    New NavEntry(EncodedStringTable.ReadText31(), IconLoader.LoadIcon(EncodedStringTable.ReadText32()), New Control() {
+                    New NavEntry(EncodedStringTable.ReadText31(), ResourceImages.LoadIconResource(EncodedStringTable.ReadText32()), New Control() {
                         NavControlFactory.CreateControl(New Group2Item3Entry1Widget1()),
                         NavControlFactory.CreateControl(New Group2Item3Entry1Widget2()),
                         NavControlFactory.CreateControl(New Group2Item3Entry1Widget3()),
@@ -98,7 +98,7 @@ Namespace Navigation
                         NavControlFactory.CreateControl(New Group2Item3Entry1Widget7()),
                         NavControlFactory.CreateControl(New Group2Item3Entry1Widget8())
                     }),
-                    New NavEntry(EncodedStringTable.ReadText33(), IconLoader.LoadIcon(EncodedStringTable.ReadText34()), New Control() {
+                    New NavEntry(EncodedStringTable.ReadText33(), ResourceImages.LoadIconResource(EncodedStringTable.ReadText34()), New Control() {
                         NavControlFactory.CreateControl(New Group2Item3Entry2Widget1()),
                         NavControlFactory.CreateControl(New Group2Item3Entry2Widget2()),
                         NavControlFactory.CreateControl(New Group2Item3Entry2Widget3()),
@@ -109,12 +109,12 @@ Namespace Navigation
                         NavControlFactory.CreateControl(New Group2Item3Entry2Widget8()),
                         NavControlFactory.CreateControl(New Group2Item3Entry2Widget9())
                     }),
-                    New NavEntry(EncodedStringTable.ReadText35(), IconLoader.LoadIcon(EncodedStringTable.ReadText34()), New Control() {
+                    New NavEntry(EncodedStringTable.ReadText35(), ResourceImages.LoadIconResource(EncodedStringTable.ReadText34()), New Control() {
                         NavControlFactory.CreateControl(New Group2Item3Entry3Widget1()),
                         NavControlFactory.CreateControl(New Group2Item3Entry3Widget2()),
                         NavControlFactory.CreateControl(New Group2Item3Entry3Widget3())
                     }),
-                    New NavEntry(EncodedStringTable.ReadText36(), IconLoader.LoadIcon(EncodedStringTable.ReadText34()), New Control() {
+                    New NavEntry(EncodedStringTable.ReadText36(), ResourceImages.LoadIconResource(EncodedStringTable.ReadText34()), New Control() {
                         NavControlFactory.CreateControl(New Group2Item3Entry4Widget1()),
                         NavControlFactory.CreateControl(New Group2Item3Entry4Widget2()),
                         NavControlFactory.CreateControl(New Group2Item3Entry4Widget3()),
@@ -122,7 +122,7 @@ Namespace Navigation
                     })
                 }),
                 New NavItem(EncodedStringTable.ReadText37(), EncodedStringTable.ReadTextAt7466Len0(), New NavHandler() {
-                    New NavEntry(EncodedStringTable.ReadText37(), IconLoader.LoadIcon(EncodedStringTable.ReadText38()), New Control() {
+                    New NavEntry(EncodedStringTable.ReadText37(), ResourceImages.LoadIconResource(EncodedStringTable.ReadText38()), New Control() {
                         NavControlFactory.CreateControl(New Group2Item4Entry1Widget1()),
                         NavControlFactory.CreateControl(New Group2Item4Entry1Widget2()),
                         NavControlFactory.CreateControl(New Group2Item4Entry1Widget3()),
@@ -149,13 +149,13 @@ Namespace Navigation
                 }),
                 New NavItem(EncodedStringTable.ReadText39(), EncodedStringTable.ReadTextAt7466Len0(), New NavHandler() {New Group2Item5Page1()}),
                 New NavItem(EncodedStringTable.ReadText40(), EncodedStringTable.ReadTextAt7466Len0(), New NavHandler() {
-                    New NavEntry(EncodedStringTable.ReadText41(), IconLoader.LoadIcon(EncodedStringTable.ReadText42()), NavControlFactory.CreateControls(ControlCatalog.GetControlSet1())),
-                    New NavEntry(EncodedStringTable.ReadText43(), IconLoader.LoadIcon(EncodedStringTable.ReadText42()), NavControlFactory.CreateControls(ControlCatalog.GetControlSet2()))
+                    New NavEntry(EncodedStringTable.ReadText41(), ResourceImages.LoadIconResource(EncodedStringTable.ReadText42()), NavControlFactory.CreateControls(ControlCatalog.GetControlSet1())),
+                    New NavEntry(EncodedStringTable.ReadText43(), ResourceImages.LoadIconResource(EncodedStringTable.ReadText42()), NavControlFactory.CreateControls(ControlCatalog.GetControlSet2()))
                 }),
                 New NavItem(EncodedStringTable.ReadText44(), EncodedStringTable.ReadTextAt7466Len0(), New NavHandler() {
-                    New NavEntry(EncodedStringTable.ReadTextAt4838Len22(), IconLoader.LoadIcon(EncodedStringTable.ReadText45()), NavControlFactory.CreateControls(ControlCatalog.GetControlSet3())),
-                    New NavEntry(EncodedStringTable.ReadText46(), IconLoader.LoadIcon(EncodedStringTable.ReadText45()), NavControlFactory.CreateControls(ControlCatalog.GetControlSet4())),
-                    New NavEntry(EncodedStringTable.ReadText22(), IconLoader.LoadIcon(EncodedStringTable.ReadText42()), NavControlFactory.CreateControls(ControlCatalog.GetControlSet5()))
+                    New NavEntry(EncodedStringTable.ReadTextAt4838Len22(), ResourceImages.LoadIconResource(EncodedStringTable.ReadText45()), NavControlFactory.CreateControls(ControlCatalog.GetControlSet3())),
+                    New NavEntry(EncodedStringTable.ReadText46(), ResourceImages.LoadIconResource(EncodedStringTable.ReadText45()), NavControlFactory.CreateControls(ControlCatalog.GetControlSet4())),
+                    New NavEntry(EncodedStringTable.ReadText22(), ResourceImages.LoadIconResource(EncodedStringTable.ReadText42()), NavControlFactory.CreateControls(ControlCatalog.GetControlSet5()))
                 }),
                 New NavItem(EncodedStringTable.ReadText47(), EncodedStringTable.ReadText48(), True, New NavHandler() {New Group2Item8Page1()})
             })
@@ -163,7 +163,7 @@ Namespace Navigation
             ' Module01 is complete here. The entries under the ReadText40 and ReadText44 items get
             ' their widgets from ControlCatalog sets through CreateControls, so ControlCatalog
             ' defines their contents rather than this table.
-            Trace.ReportProgress(70)
+            SplashScreen.SplashForm.SetProgressValue(70)
 
             ' ReadText07 titles an item here and the third item of Section1. ReadText61 is also
             ' the description of the last item in NewModule04. A change to either text shows up in
@@ -171,7 +171,7 @@ Namespace Navigation
             Dim Section3 As New NavGroup(EncodedStringTable.ReadText49(), EncodedStringTable.ReadText50(), New NavItem() {
                 New NavItem(EncodedStringTable.ReadText51(), EncodedStringTable.ReadTextAt7466Len0(), New NavHandler() {New Group3Item1Page1(), New Group3Item1Page2()}),
                 New NavItem(EncodedStringTable.ReadText52(), EncodedStringTable.ReadTextAt7466Len0(), True, New NavHandler() {
-                    New NavEntry(EncodedStringTable.ReadText53(), IconLoader.LoadIcon(EncodedStringTable.ReadText54()), New Control() {
+                    New NavEntry(EncodedStringTable.ReadText53(), ResourceImages.LoadIconResource(EncodedStringTable.ReadText54()), New Control() {
                         NavControlFactory.CreateControl(New Group3Item2Entry1Widget1()),
                         NavControlFactory.CreateControl(New Group3Item2Entry1Widget2()),
                         NavControlFactory.CreateControl(New Group3Item2Entry1Widget3()),
@@ -179,7 +179,7 @@ Namespace Navigation
                         NavControlFactory.CreateControl(New Group3Item2Entry1Widget5()),
                         NavControlFactory.CreateControl(New Group3Item2Entry1Widget6())
                     }),
-                    New NavEntry(EncodedStringTable.ReadText55(), IconLoader.LoadIcon(EncodedStringTable.ReadText54()), New Control() {
+                    New NavEntry(EncodedStringTable.ReadText55(), ResourceImages.LoadIconResource(EncodedStringTable.ReadText54()), New Control() {
                         NavControlFactory.CreateControl(New Group3Item2Entry2Widget1()),
                         NavControlFactory.CreateControl(New Group3Item2Entry2Widget2(), 200),
                         NavControlFactory.CreateControl(New Group3Item2Entry2Widget3(), 200),
@@ -188,7 +188,7 @@ Namespace Navigation
                 }),
                 New NavItem(EncodedStringTable.ReadText56(), EncodedStringTable.ReadTextAt7466Len0(), True, New NavHandler() {New Group3Item3Page1(), New Group3Item3Page2()}),
                 New NavItem(EncodedStringTable.ReadText57(), EncodedStringTable.ReadTextAt7466Len0(), True, New NavHandler() {
-                    New NavEntry(EncodedStringTable.ReadText58(), IconLoader.LoadIcon(EncodedStringTable.ReadText59()), New Control() {
+                    New NavEntry(EncodedStringTable.ReadText58(), ResourceImages.LoadIconResource(EncodedStringTable.ReadText59()), New Control() {
                         NavControlFactory.CreateControl(New Group3Item4Entry1Widget1()),
                         NavControlFactory.CreateControl(New Group3Item4Entry1Widget2()),
                         NavControlFactory.CreateControl(New Group3Item4Entry1Widget3()),
@@ -203,14 +203,14 @@ Namespace Navigation
 
             ' Section3 is fully built at this point. Its first and third items each carry two page
             ' objects instead of one.
-            Trace.ReportProgress(96)
+            SplashScreen.SplashForm.SetProgressValue(96)
 
             ' ReadText65 titles the first entry of three different items in this group, and
             ' ReadText74 names both the third item and its only entry. These labels are shared, so
             ' they cannot be changed for just one place.
             Dim NewModule04 As New NavGroup(EncodedStringTable.ReadText62(), EncodedStringTable.ReadText63(), New NavItem() {
                 New NavItem(EncodedStringTable.ReadText64(), EncodedStringTable.ReadTextAt7466Len0(), New NavHandler() {
-                    New NavEntry(EncodedStringTable.ReadText65(), IconLoader.LoadIcon(EncodedStringTable.ReadText66()), New Control() {
+                    New NavEntry(EncodedStringTable.ReadText65(), ResourceImages.LoadIconResource(EncodedStringTable.ReadText66()), New Control() {
                         NavControlFactory.CreateControl(New Group4Item1Entry1Widget1()),
                         NavControlFactory.CreateControl(New Group4Item1Entry1Widget2()),
                         NavControlFactory.CreateControl(New Group4Item1Entry1Widget3()),
@@ -239,20 +239,20 @@ Namespace Navigation
                         NavControlFactory.CreateControl(New Group4Item1Entry1Widget26()),
                         NavControlFactory.CreateControl(New Group4Item1Entry1Widget27())
                     }),
-                    New NavEntry(EncodedStringTable.ReadText67(), IconLoader.LoadIcon(EncodedStringTable.ReadText66()), New Control() {
+                    New NavEntry(EncodedStringTable.ReadText67(), ResourceImages.LoadIconResource(EncodedStringTable.ReadText66()), New Control() {
                         NavControlFactory.CreateControl(New Group4Item1Entry2Widget1()),
                         NavControlFactory.CreateControl(New Group4Item1Entry2Widget2()),
                         NavControlFactory.CreateControl(New Group4Item1Entry2Widget3()),
                         NavControlFactory.CreateControl(New Group4Item1Entry2Widget4()),
                         NavControlFactory.CreateControl(New Group4Item1Entry2Widget5())
                     }),
-                    New NavEntry(EncodedStringTable.ReadText68(), 1, IconLoader.LoadIcon(EncodedStringTable.ReadText66()), New Control() {
+                    New NavEntry(EncodedStringTable.ReadText68(), 1, ResourceImages.LoadIconResource(EncodedStringTable.ReadText66()), New Control() {
                         NavControlFactory.CreateControl(New Group4Item1Entry3Widget1()),
                         NavControlFactory.CreateControl(New Group4Item1Entry3Widget2(), 200)
                     })
                 }),
                 New NavItem(EncodedStringTable.ReadText69(), EncodedStringTable.ReadTextAt7466Len0(), True, New NavHandler() {
-                    New NavEntry(EncodedStringTable.ReadText70(), IconLoader.LoadIcon(EncodedStringTable.ReadText71()), New Control() {
+                    New NavEntry(EncodedStringTable.ReadText70(), ResourceImages.LoadIconResource(EncodedStringTable.ReadText71()), New Control() {
                         NavControlFactory.CreateControl(New Group4Item2Entry1Widget1()),
                         NavControlFactory.CreateControl(New Group4Item2Entry1Widget2()),
                         NavControlFactory.CreateControl(New Group4Item2Entry1Widget3()),
@@ -265,7 +265,7 @@ Namespace Navigation
                         NavControlFactory.CreateControl(New Group4Item2Entry1Widget10()),
                         NavControlFactory.CreateControl(New Group4Item2Entry1Widget11())
                     }),
-                    New NavEntry(EncodedStringTable.ReadText72(), IconLoader.LoadIcon(EncodedStringTable.ReadText71()), New Control() {
+                    New NavEntry(EncodedStringTable.ReadText72(), ResourceImages.LoadIconResource(EncodedStringTable.ReadText71()), New Control() {
                         NavControlFactory.CreateControl(New Group4Item2Entry2Widget1()),
                         NavControlFactory.CreateControl(New Group4Item2Entry2Widget2()),
                         NavControlFactory.CreateControl(New Group4Item2Entry2Widget3()),
@@ -275,7 +275,7 @@ Namespace Navigation
                         NavControlFactory.CreateControl(New Group4Item2Entry2Widget7()),
                         NavControlFactory.CreateControl(New Group4Item2Entry2Widget8())
                     }),
-                    New NavEntry(EncodedStringTable.ReadText73(), IconLoader.LoadIcon(EncodedStringTable.ReadText71()), New Control() {
+                    New NavEntry(EncodedStringTable.ReadText73(), ResourceImages.LoadIconResource(EncodedStringTable.ReadText71()), New Control() {
                         NavControlFactory.CreateControl(New Group4Item2Entry3Widget1()),
                         NavControlFactory.CreateControl(New Group4Item2Entry3Widget2()),
                         NavControlFactory.CreateControl(New Group4Item2Entry3Widget3()),
@@ -288,7 +288,7 @@ Namespace Navigation
                     })
                 }),
                 New NavItem(EncodedStringTable.ReadText74(), EncodedStringTable.ReadTextAt7466Len0(), New NavHandler() {
-                    New NavEntry(EncodedStringTable.ReadText74(), IconLoader.LoadIcon(EncodedStringTable.ReadText75()), New Control() {
+                    New NavEntry(EncodedStringTable.ReadText74(), ResourceImages.LoadIconResource(EncodedStringTable.ReadText75()), New Control() {
                         NavControlFactory.CreateControl(New Group4Item3Entry1Widget1()),
                         NavControlFactory.CreateControl(New Group4Item3Entry1Widget2()),
                         NavControlFactory.CreateControl(New Group4Item3Entry1Widget3()),
@@ -299,7 +299,7 @@ Namespace Navigation
                         NavControlFactory.CreateControl(New Group4Item3Entry1Widget8()),
                         NavControlFactory.CreateControl(New Group4Item3Entry1Widget9())
                     }),
-                    New NavEntry(EncodedStringTable.ReadText76(), IconLoader.LoadIcon(EncodedStringTable.ReadText75()), New Control() {
+                    New NavEntry(EncodedStringTable.ReadText76(), ResourceImages.LoadIconResource(EncodedStringTable.ReadText75()), New Control() {
                         NavControlFactory.CreateControl(New Group4Item3Entry2Widget1()),
                         NavControlFactory.CreateControl(New Group4Item3Entry2Widget2()),
                         NavControlFactory.CreateControl(New Group4Item3Entry2Widget3()),
@@ -309,7 +309,7 @@ Namespace Navigation
                     })
                 }),
                 New NavItem(EncodedStringTable.ReadText77(), EncodedStringTable.ReadText78(), New NavHandler() {
-                    New NavEntry(EncodedStringTable.ReadText65(), IconLoader.LoadIcon(EncodedStringTable.ReadText79()), New Control() {
+                    New NavEntry(EncodedStringTable.ReadText65(), ResourceImages.LoadIconResource(EncodedStringTable.ReadText79()), New Control() {
                         NavControlFactory.CreateControl(New Group4Item4Entry1Widget1()),
                         NavControlFactory.CreateControl(New Group4Item4Entry1Widget2()),
                         NavControlFactory.CreateControl(New Group4Item4Entry1Widget3()),
@@ -323,7 +323,7 @@ Namespace Navigation
                         NavControlFactory.CreateControl(New Group4Item4Entry1Widget11()),
                         NavControlFactory.CreateControl(New Group4Item4Entry1Widget12())
                     }),
-                    New NavEntry(EncodedStringTable.ReadText80(), IconLoader.LoadIcon(EncodedStringTable.ReadText81()), New Control() {
+                    New NavEntry(EncodedStringTable.ReadText80(), ResourceImages.LoadIconResource(EncodedStringTable.ReadText81()), New Control() {
                         NavControlFactory.CreateControl(New Group4Item4Entry2Widget1()),
                         NavControlFactory.CreateControl(New Group4Item4Entry2Widget2()),
                         NavControlFactory.CreateControl(New Group4Item4Entry2Widget3()),
@@ -331,14 +331,14 @@ Namespace Navigation
                         NavControlFactory.CreateControl(New Group4Item4Entry2Widget5()),
                         NavControlFactory.CreateControl(New Group4Item4Entry2Widget6())
                     }),
-                    New NavEntry(EncodedStringTable.ReadText82(), IconLoader.LoadIcon(EncodedStringTable.ReadText81()), New Control() {
+                    New NavEntry(EncodedStringTable.ReadText82(), ResourceImages.LoadIconResource(EncodedStringTable.ReadText81()), New Control() {
                         NavControlFactory.CreateControl(New Group4Item4Entry3Widget1()),
                         NavControlFactory.CreateControl(New Group4Item4Entry3Widget2()),
                         NavControlFactory.CreateControl(New Group4Item4Entry3Widget3())
                     })
                 }),
                 New NavItem(EncodedStringTable.ReadText83(), EncodedStringTable.ReadTextAt7466Len0(), True, New NavHandler() {
-                    New NavEntry(EncodedStringTable.ReadText65(), IconLoader.LoadIcon(EncodedStringTable.ReadText81()), New Control() {
+                    New NavEntry(EncodedStringTable.ReadText65(), ResourceImages.LoadIconResource(EncodedStringTable.ReadText81()), New Control() {
                         NavControlFactory.CreateControl(New Group4Item5Entry1Widget1()),
                         NavControlFactory.CreateControl(New Group4Item5Entry1Widget2()),
                         NavControlFactory.CreateControl(New Group4Item5Entry1Widget3()),
@@ -348,7 +348,7 @@ Namespace Navigation
                     })
                 }),
                 New NavItem(EncodedStringTable.ReadText84(), EncodedStringTable.ReadText85(), True, New NavHandler() {
-                    New NavEntry(EncodedStringTable.ReadText86(), IconLoader.LoadIcon(EncodedStringTable.ReadText87()), New Control() {
+                    New NavEntry(EncodedStringTable.ReadText86(), ResourceImages.LoadIconResource(EncodedStringTable.ReadText87()), New Control() {
                         NavControlFactory.CreateControl(New Group4Item6Entry1Widget1()),
                         NavControlFactory.CreateControl(New Group4Item6Entry1Widget2()),
                         NavControlFactory.CreateControl(New Group4Item6Entry1Widget3()),
@@ -368,7 +368,7 @@ Namespace Navigation
                         NavControlFactory.CreateControl(New Group4Item6Entry1Widget17()),
                         NavControlFactory.CreateControl(New Group4Item6Entry1Widget18())
                     }),
-                    New NavEntry(EncodedStringTable.ReadText88(), IconLoader.LoadIcon(EncodedStringTable.ReadText87()), New Control() {
+                    New NavEntry(EncodedStringTable.ReadText88(), ResourceImages.LoadIconResource(EncodedStringTable.ReadText87()), New Control() {
                         NavControlFactory.CreateControl(New Group4Item6Entry2Widget1()),
                         NavControlFactory.CreateControl(New Group4Item6Entry2Widget2()),
                         NavControlFactory.CreateControl(New Group4Item6Entry2Widget3()),
@@ -386,7 +386,7 @@ Namespace Navigation
                     New Group4Item6Page3()
                 }),
                 New NavItem(EncodedStringTable.ReadText89(), EncodedStringTable.ReadText90(), True, New NavHandler() {
-                    New NavEntry(EncodedStringTable.ReadText91(), IconLoader.LoadIcon(EncodedStringTable.ReadText92()), New Control() {
+                    New NavEntry(EncodedStringTable.ReadText91(), ResourceImages.LoadIconResource(EncodedStringTable.ReadText92()), New Control() {
                         NavControlFactory.CreateControl(New Group4Item7Entry1Widget1()),
                         NavControlFactory.CreateControl(New Group4Item7Entry1Widget2()),
                         NavControlFactory.CreateControl(New Group4Item7Entry1Widget3()),
@@ -399,7 +399,7 @@ Namespace Navigation
                         NavControlFactory.CreateControl(New Group4Item7Entry1Widget10()),
                         NavControlFactory.CreateControl(New Group4Item7Entry1Widget11())
                     }),
-                    New NavEntry(EncodedStringTable.ReadTextAt4754Len30(), IconLoader.LoadIcon(EncodedStringTable.ReadText92()), New Control() {
+                    New NavEntry(EncodedStringTable.ReadTextAt4754Len30(), ResourceImages.LoadIconResource(EncodedStringTable.ReadText92()), New Control() {
                         NavControlFactory.CreateControl(New Group4Item7Entry2Widget1()),
                         NavControlFactory.CreateControl(New Group4Item7Entry2Widget2()),
                         NavControlFactory.CreateControl(New Group4Item7Entry2Widget3()),
@@ -434,7 +434,7 @@ Namespace Navigation
 
             ' Reported only after NewModule04 exists, so 100 means all four groups have been
             ' built, though the array has not yet been returned.
-            Trace.ReportProgress(100)
+            SplashScreen.SplashForm.SetProgressValue(100)
 
             ' The array order fixes the group order the caller receives. Construction order and
             ' progress reporting above are separate, so moving a group here does not move its

@@ -4,7 +4,7 @@ Public Class ShellPanel
     Public Sub New()
         InitializeComponent()
         ' Set after InitializeComponent, which has already sized the header bar to 18 pixels high.
-        MyBase.SetHeaderImage(IconLoader.LoadImage(App.Resources.EncodedStringTable.ReadTextAt5030Len18()))
+        MyBase.SetHeaderImage(ResourceImages.LoadBitmapResource(App.Resources.EncodedStringTable.ReadTextAt5030Len18()))
     End Sub
 
 End Class

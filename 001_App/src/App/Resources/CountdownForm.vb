@@ -18,7 +18,7 @@ Public Class CountdownForm
         Try
             System.Diagnostics.Process.Start(Definitions.WebSiteReminderBeta)
         Catch ex As Exception
-            Core.LogException(ex)
+            ErrorReporter.dd(ex)
         End Try
     End Sub
 

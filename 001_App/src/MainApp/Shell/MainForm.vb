@@ -20,8 +20,8 @@ Partial Public Class MainForm
         o.BackgroundTasks.__n3992d774a594668a20d1216e()
         o.SessionManager.__n1a0f0970417dae190017e5fc(New System.EventHandler(AddressOf OnSessionChanged))
         Me.m_Ribbon.Pages.Clear()
-        Me.m_pageList = d.bT()
-        For Each nav As PageGroup In Me.m_pageList
+        Me.m_pageList = NavigationBuilder.BuildGroups()
+        For Each nav As NavGroup In Me.m_pageList
             Me.m_Ribbon.Pages.Add(nav)
             Me.m_Ribbon.Items.AddRange(nav.ai.ToArray())
         Next
@@ -29,7 +29,7 @@ Partial Public Class MainForm
         ' runs before the handlers below are attached, so the first display is shown directly and
         ' not through OnRunChanged.
         Me.HandleSelectedRunChanged(Me.m_pageList(0).ag(0))
-        For Each nav As PageGroup In Me.m_pageList
+        For Each nav As NavGroup In Me.m_pageList
             nav.b3(New System.EventHandler(Of PageEventArgs)(AddressOf OnRunChanged))
         Next
         Me.m_panel1.BackColor = u.AppConstants.__n5929a153adbb8714061fe89c
@@ -65,8 +65,8 @@ Partial Public Class MainForm
     ''' </summary>
     Private Sub OnMessageClicked(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim messageType As Type = CType(sender, Type)
-        For Each nav As PageGroup In m_pageList
-            For Each lr As o.CachePage In nav.ag
+        For Each nav As NavGroup In m_pageList
+            For Each lr As NavItem In nav.ag
                 If lr.AF()(0).GetType() Is messageType Then
                     Me.HandleSelectedRunChanged(lr)
                     ' Lets the newly placed display paint before its run starts.
@@ -98,7 +98,7 @@ Partial Public Class MainForm
                 Me.m_dock3.Visibility = DevExpress.XtraBars.Docking.DockVisibility.Visible
             End If
         Catch err As System.Exception
-            u.AppState.__nb604409004ca68b1d8e29e49(err)
+            ErrorReporter.dd(err)
         End Try
     End Sub
     ''' <summary>
@@ -111,17 +111,17 @@ Partial Public Class MainForm
             If Not o.LicenseStatus.Uwa Then
                 Me.OnTimerTick()
             ElseIf Me.m_startBarButtonItem Then
-                Me.m_minimizeRibbonBarStaticItem.Glyph = u.ImageLoader.__n81bf5f75dae6f0a5879a312d(ResourceStrings.ρ())
+                Me.m_minimizeRibbonBarStaticItem.Glyph = ResourceImages.LoadBitmapResource(ResourceStrings.ρ())
                 Me.m_minimizeRibbonBarStaticItem.Caption = ResourceStrings.dz()
                 Me.m_startBarButtonItem = False
             Else
-                Me.m_minimizeRibbonBarStaticItem.Glyph = u.ImageLoader.__n81bf5f75dae6f0a5879a312d(ResourceStrings.І())
+                Me.m_minimizeRibbonBarStaticItem.Glyph = ResourceImages.LoadBitmapResource(ResourceStrings.І())
                 Me.m_minimizeRibbonBarStaticItem.Caption = ResourceStrings.Ї()
                 Me.m_startBarButtonItem = True
             End If
             System.Windows.Forms.Application.DoEvents()
         Catch err As System.Exception
-            u.AppState.__nb604409004ca68b1d8e29e49(err)
+            ErrorReporter.dd(err)
         End Try
     End Sub
     Private Sub OnSessionChanged(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -157,7 +157,7 @@ Partial Public Class MainForm
             End If
             o.ModalRunner.IA(Nothing, what, Watchdog)
         Catch exc As Exception
-            u.AppState.__n4e0678e63942fa53ead8efd3(exc)
+            ErrorReporter.dd(exc)
         End Try
         ' Runs whether or not the call above threw.
         u.AppState.__n2e47d2b0954699c1426e4e71(ResourceStrings.υ(), ResourceStrings.φ())
@@ -198,7 +198,7 @@ Partial Public Class MainForm
     Private Sub OnRunChanged(ByVal sender As Object, ByVal selection As PageEventArgs)
         Me.HandleSelectedRunChanged(selection.am)
     End Sub
-    Private Sub HandleSelectedRunChanged(ByVal display As o.CachePage)
+    Private Sub HandleSelectedRunChanged(ByVal display As NavItem)
         'if this is the same display as before, then dont reset it
         If Me.m_selectedDisplay Is display Then
             Return
@@ -277,7 +277,7 @@ Partial Public Class MainForm
                 Me.Location = New System.Drawing.Point(u.ConfigStore.__n150650dd8a145139e4d3681d(ResourceStrings.ϊ(), 50), u.ConfigStore.__n150650dd8a145139e4d3681d(ResourceStrings.ϋ(), 50))
             End If
         Catch err As System.Exception
-            u.AppState.__nb604409004ca68b1d8e29e49(err)
+            ErrorReporter.dd(err)
         End Try
     End Sub
     Private Sub OnBarButtonItemHelpAbout(ByVal obj As Object, ByVal args As DevExpress.XtraBars.ItemClickEventArgs)
@@ -332,7 +332,7 @@ Partial Public Class MainForm
     ''' </summary>
     Private Sub OnTimerTick()
         Me.m_timer1.[Stop]()
-        Me.m_minimizeRibbonBarStaticItem.Glyph = u.ImageLoader.__n81bf5f75dae6f0a5879a312d(ResourceStrings.ρ())
+        Me.m_minimizeRibbonBarStaticItem.Glyph = ResourceImages.LoadBitmapResource(ResourceStrings.ρ())
         Me.m_minimizeRibbonBarStaticItem.Caption = ResourceStrings.dz()
     End Sub
     Private Sub OnLoad(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -357,7 +357,7 @@ Partial Public Class MainForm
             ' The formatted string is started as given. A failure is reported and not thrown.
             System.Diagnostics.Process.Start(strUserGuideCmdLine)
         Catch exc As System.Exception
-            u.AppState.__n4e0678e63942fa53ead8efd3(exc)
+            ErrorReporter.dd(exc)
         End Try
     End Sub
     Private Sub m_barButtonItemHelpUserGuide_ItemClick(ByVal obj As System.Object, ByVal args As DevExpress.XtraBars.ItemClickEventArgs)
@@ -366,7 +366,7 @@ Partial Public Class MainForm
             Dim strUserGuideCmdLine As String = [String].Format(ResourceStrings.π(), strExePath)
             System.Diagnostics.Process.Start(strUserGuideCmdLine)
         Catch exc As System.Exception
-            u.AppState.__n4e0678e63942fa53ead8efd3(exc)
+            ErrorReporter.dd(exc)
         End Try
     End Sub
     Private Shared Sub WatchForKnownExitError()
@@ -382,7 +382,7 @@ Partial Public Class MainForm
     Private Shared m_setDisplayWatchdog As System.Windows.Forms.MethodInvoker = Nothing
     Private m_canExit As Boolean
     Private m_startBarButtonItem As Boolean = True
-    Private m_selectedDisplay As o.CachePage
-    Private m_pageList As PageGroup()
+    Private m_selectedDisplay As NavItem
+    Private m_pageList As NavGroup()
 End Class
 End Namespace
