@@ -100,6 +100,7 @@ namespace DevExpress.XtraBars.Ribbon
             Dock = DockStyle.Top;
             tabs.GripStyle = ToolStripGripStyle.Hidden;
             bar.GripStyle = ToolStripGripStyle.Hidden;
+            bar.LayoutStyle = ToolStripLayoutStyle.Flow;
             appButton.ImageScaling = ToolStripItemImageScaling.None;
             Controls.Add(bar);
             Controls.Add(tabs);
@@ -213,9 +214,16 @@ namespace DevExpress.XtraBars.Ribbon
             FitHeight();
         }
 
+        protected override void OnSizeChanged(EventArgs e)
+        {
+            base.OnSizeChanged(e);
+            FitHeight();
+        }
+
+        /// <summary>The buttons wrap onto more rows when the window is narrow.</summary>
         private void FitHeight()
         {
-            int height = bar.PreferredSize.Height;
+            int height = bar.GetPreferredSize(new Size(Width, 0)).Height;
             if (headersMode != ShowPageHeadersMode.Hide) height += tabs.PreferredSize.Height;
             Height = height;
         }

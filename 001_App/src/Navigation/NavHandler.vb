@@ -5,7 +5,7 @@ Namespace Navigation
 Public Class NavHandler
     Inherits UserControl
 
-    Protected Friend headerBar As New Label() With {.Dock = DockStyle.Top, .Height = 18, .ImageAlign = ContentAlignment.MiddleLeft, .TextAlign = ContentAlignment.MiddleLeft}
+    Protected Friend headerBar As New Label() With {.Dock = DockStyle.Top, .Height = 18, .ImageAlign = ContentAlignment.MiddleLeft}
 
     Public Sub New()
         Controls.Add(headerBar)
@@ -23,9 +23,8 @@ Public Class NavEntry
     Inherits NavHandler
 
     Public Sub New(ByVal title As String, ByVal icon As Icon, ByVal items As Control())
-        headerBar.Text = title
-        headerBar.Padding = New Padding(18, 0, 0, 0)
         SetHeaderImage(icon.ToBitmap())
+        headerBar.Controls.Add(New Label() With {.Text = title, .Location = New Point(18, 2), .AutoSize = True})
         Dim top As Integer = headerBar.Height
         For Each item As Control In items
             item.Location = New Point(18, top)
