@@ -140,12 +140,26 @@ Public Class MainFormTests
     End Sub
 
     <Fact>
-    Public Sub HelpAboutAndOptionsOpenTheirWindows()
+    Public Sub HelpAboutShowsNameAndVersionUntilOkAndOptionsOpens()
         Using form As MainApp.Shell.MainForm = NewMainForm()
-            Dim opened As List(Of Type) = Answer(DialogResult.OK)
+            Dim shownText As String = Nothing
+            Dim result As DialogResult
+            Dim timer As New Timer() With {.Interval = 100}
+            AddHandler timer.Tick, Sub()
+                                       For Each about As o.SettingsForm In Application.OpenForms.OfType(Of o.SettingsForm)().ToArray()
+                                           timer.Stop()
+                                           shownText = String.Join(" ", about.Controls.OfType(Of Label)().Select(Function(l) l.Text))
+                                           about.AcceptButton?.PerformClick()
+                                           result = about.DialogResult
+                                           If result = DialogResult.None Then about.Close()
+                                       Next
+                                   End Sub
+            timer.Start()
             Click(Part(Of DevExpress.XtraBars.Ribbon.RibbonControl)(form, "m_Ribbon"), ResourceStrings.Ή())
-            Assert.Equal({GetType(o.SettingsForm)}, opened)
-            opened = Answer(DialogResult.OK)
+            Assert.Contains(Application.ProductName, shownText)
+            Assert.Contains(Application.ProductVersion, shownText)
+            Assert.Equal(DialogResult.OK, result)
+            Dim opened As List(Of Type) = Answer(DialogResult.OK)
             Click(Part(Of DevExpress.XtraBars.Ribbon.RibbonStatusBar)(form, "m_StatusBar"), ResourceStrings.Γ())
             Assert.Equal({GetType(o.OptionsDialog)}, opened)
         End Using

@@ -109,10 +109,20 @@ Friend Class OptionsDialog
 End Class
 
 ''' <summary>
-''' The Help About window; its content is not in the files.
+''' The Help About window: the program's name and version, and OK, which closes it.
 ''' </summary>
 Friend Class SettingsForm
     Inherits Form
+
+    Friend Sub New()
+        Dim ok As New Button() With {.Text = "OK", .DialogResult = DialogResult.OK, .Dock = DockStyle.Bottom}
+        Me.ClientSize = New Size(320, 90)
+        Me.StartPosition = FormStartPosition.CenterParent
+        Me.Controls.Add(New Label() With {.Text = Application.ProductName & " " & Application.ProductVersion, .Dock = DockStyle.Fill, .TextAlign = ContentAlignment.MiddleCenter})
+        Me.Controls.Add(ok)
+        Me.AcceptButton = ok
+        Me.CancelButton = ok
+    End Sub
 End Class
 
 ''' <summary>
