@@ -144,24 +144,22 @@ Public Class MainFormTests
         Using form As MainApp.Shell.MainForm = NewMainForm()
             Dim shownText As String = Nothing
             Dim result As DialogResult
-            Dim timer As New Timer() With {.Interval = 100}
-            AddHandler timer.Tick, Sub()
-                                       For Each about As o.SettingsForm In Application.OpenForms.OfType(Of o.SettingsForm)().ToArray()
-                                           timer.Stop()
-                                           shownText = String.Join(" ", about.Controls.OfType(Of Label)().Select(Function(l) l.Text))
-                                           about.AcceptButton?.PerformClick()
-                                           result = about.DialogResult
-                                           If result = DialogResult.None Then about.Close()
-                                       Next
-                                   End Sub
-            timer.Start()
+            Dim opened As Type = Nothing
+            OnNextModals(1, Sub(about)
+                                opened = about.GetType()
+                                shownText = String.Join(" ", about.Controls.OfType(Of Label)().Select(Function(l) l.Text))
+                                about.AcceptButton?.PerformClick()
+                                result = about.DialogResult
+                                If result = DialogResult.None Then about.Close()
+                            End Sub)
             Click(Part(Of DevExpress.XtraBars.Ribbon.RibbonControl)(form, "m_Ribbon"), ResourceStrings.Ή())
+            Assert.Equal(GetType(o.SettingsForm), opened)
             Assert.Contains(Application.ProductName, shownText)
             Assert.Contains(Application.ProductVersion, shownText)
             Assert.Equal(DialogResult.OK, result)
-            Dim opened As List(Of Type) = Answer(DialogResult.OK)
+            Dim options As List(Of Type) = Answer(DialogResult.OK)
             Click(Part(Of DevExpress.XtraBars.Ribbon.RibbonStatusBar)(form, "m_StatusBar"), ResourceStrings.Γ())
-            Assert.Equal({GetType(o.OptionsDialog)}, opened)
+            Assert.Equal({GetType(o.OptionsDialog)}, options)
         End Using
     End Sub
 

@@ -47,19 +47,28 @@ Friend Module TestSupport
     ''' </summary>
     Friend Function Answer(ByVal ParamArray results As DialogResult()) As List(Of Type)
         Dim seen As New List(Of Type)
+        OnNextModals(results.Length, Sub(form)
+                                         seen.Add(form.GetType())
+                                         form.DialogResult = results(seen.Count - 1)
+                                     End Sub)
+        Return seen
+    End Function
+
+    ''' <summary>
+    ''' Hands each of the next count modal windows that open (but the modal runner) to the action.
+    ''' </summary>
+    Friend Sub OnNextModals(ByVal count As Integer, ByVal action As Action(Of Form))
         Dim answered As New HashSet(Of Form)
         Dim timer As New Timer() With {.Interval = 100}
         AddHandler timer.Tick, Sub()
                                    For Each form As Form In Application.OpenForms.Cast(Of Form)().ToArray()
                                        If form.Modal AndAlso Not TypeOf form Is o.ModalRunner AndAlso answered.Add(form) Then
-                                           seen.Add(form.GetType())
-                                           form.DialogResult = results(seen.Count - 1)
-                                           If seen.Count = results.Length Then timer.Stop()
+                                           If answered.Count = count Then timer.Stop()
+                                           action(form)
                                            Return
                                        End If
                                    Next
                                End Sub
         timer.Start()
-        Return seen
-    End Function
+    End Sub
 End Module
