@@ -1,9 +1,11 @@
 /* shell32.c - a stand-in for the Windows DLL shell32.dll, for running under Mono.
  * Mono maps "shell32.dll"/"shell32" to libshell32.so beside the assembly.
  * SHFileOperation: copy/move/delete/rename on real files, no dialogs, no undo, no wildcards,
- * existing targets are overwritten; returns 0 or an errno value (ENOENT = 2, as the Win32 code).
- * Icons: only .ico files; a handle is a libgdiplus GpImage*, which Mono's Icon.FromHandle and
- * Bitmap.FromHicon accept. libgdiplus is loaded with dlopen, so there is no link dependency. */
+ * existing targets are overwritten; of the flags only FOF_MULTIDESTFILES (1) is read, which pairs
+ * each source with its own target; returns 0 or an errno value (ENOENT = 2, as the Win32 code).
+ * Icons: only .ico files; a handle is a low copy of a libgdiplus GpImage* (low_handle), which
+ * Mono's Icon.FromHandle and Bitmap.FromHicon accept. libgdiplus is loaded with dlopen, so there
+ * is no link dependency. */
 #define _GNU_SOURCE
 #include <dirent.h>
 #include <dlfcn.h>
@@ -87,7 +89,7 @@ int SHFileOperationW(SHFILEOPSTRUCTW *op) {
     op->fAnyOperationsAborted = 0;
     t = op->pTo && *op->pTo ? op->pTo : NULL;
     for (s = op->pFrom; *s && !r; s += len16(s) + 1) {
-        char *src = u16to8(s), *tgt = t ? u16to8(t) : NULL, *dst = NULL, *b; struct stat st;
+        char *src = u16to8(s), *tgt = t && *t ? u16to8(t) : NULL, *dst = NULL, *b; struct stat st;
         for (b = src + strlen(src); b > src + 1 && b[-1] == '/'; ) *--b = 0;
         if (lstat(src, &st)) r = errno;
         else if (op->wFunc == 3) r = remove_tree(src);
@@ -103,7 +105,7 @@ int SHFileOperationW(SHFILEOPSTRUCTW *op) {
             }
         }
         free(src); free(tgt); free(dst);
-        if (t && t[len16(t) + 1]) t += len16(t) + 1; /* several targets pair up with the sources */
+        if (t && *t && (op->fFlags & 1)) t += len16(t) + 1;
     }
     return r;
 }
@@ -137,7 +139,8 @@ static void *load_ico(const char *path, int index) {
     free(w); return img;
 }
 
-/* ExtractIconExA's handles are 32-bit ints, but libgdiplus images live at 64-bit addresses.
+/* Icon handles are 32-bit ints (ExtractIconExA's, and DestroyIcon's as the callers declare it),
+ * but libgdiplus images live at 64-bit addresses.
  * So the GpImage struct is copied into a page below 2 GB (MAP_32BIT), behind a 16-byte header
  * holding ICO_MAGIC, its size and the original; the copy shares the original's pixel data and is
  * only read (Bitmap.FromHicon clones it). DestroyIcon in libuser32.so disposes the original and
@@ -156,7 +159,7 @@ static int low_handle(void *img) {
 
 void *ExtractIconA(void *hinst, const char *file, int index) {
     if (index == -1) return (void *)(intptr_t)(file && is_ico(file)); /* icon count */
-    return load_ico(file, index);
+    return (void *)(intptr_t)low_handle(load_ico(file, index));
 }
 
 int ExtractIconExA(const char *file, int index, int *large, int *small, unsigned n) {
@@ -171,7 +174,7 @@ int ExtractIconExA(const char *file, int index, int *large, int *small, unsigned
 uintptr_t SHGetFileInfo(const char *path, unsigned attr, void **psfi, unsigned cb, unsigned flags) {
     void *img = NULL;
     if (!(flags & 0x100)) return 0;
-    img = load_ico(path, 0);
+    img = (void *)(intptr_t)low_handle(load_ico(path, 0));
     if (psfi && cb >= sizeof(void *)) *psfi = img;
     return img != NULL;
 }

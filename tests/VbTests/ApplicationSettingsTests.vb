@@ -1,4 +1,5 @@
 Imports System.IO
+Imports System.Runtime.InteropServices
 Imports FileOperations
 Imports IconExtraction
 
@@ -21,6 +22,9 @@ Public Class ApplicationSettingsTests
         Assert.False(File.Exists(Path.Combine(folder, "b.txt")))
         Assert.True(Run(FileOperation.FileOperationKind.Rename, Path.Combine(folder, "c.txt"), Path.Combine(folder, "d.txt")))
         Assert.True(File.Exists(Path.Combine(folder, "d.txt")))
+        Dim into As String = Directory.CreateDirectory(Path.Combine(folder, "into")).FullName
+        Assert.True(New FileOperation() With {.SourcePaths = New String() {a, Path.Combine(folder, "d.txt")}, .TargetPaths = New String() {into}}.Execute())
+        Assert.True(File.Exists(Path.Combine(into, "a.txt")) AndAlso File.Exists(Path.Combine(into, "d.txt")))
         Assert.True(Run(FileOperation.FileOperationKind.Delete, a))
         Assert.False(File.Exists(a))
     End Sub
@@ -69,6 +73,21 @@ Public Class ApplicationSettingsTests
         Assert.Equal(CShort(-1), ShellInterop.ShellNativeMethods.ToLowWord(&H1FFFF))
         Assert.Equal(CShort(9029), ShellInterop.ShellNativeMethods.ToLowWord(&H12345))
         Assert.Equal(CShort(&H7FFF), ShellInterop.ShellNativeMethods.ToLowWord(&H7FFF))
+    End Sub
+
+    <Fact>
+    Public Sub StrRetHasTheSizeAndUnionOffsetOfTheNativeStructure()
+        ' A pinned array shows the memory that a native call is handed.
+        Dim items(1) As ShellInterop.ShellNativeMethods.StrRet
+        items(0).Data.OleString = New IntPtr(&H1234)
+        Dim handle As GCHandle = GCHandle.Alloc(items, GCHandleType.Pinned)
+        Try
+            Dim first As IntPtr = Marshal.UnsafeAddrOfPinnedArrayElement(items, 0)
+            Assert.Equal(If(IntPtr.Size = 8, 272L, 264L), Marshal.UnsafeAddrOfPinnedArrayElement(items, 1).ToInt64() - first.ToInt64())
+            Assert.Equal(New IntPtr(&H1234), Marshal.ReadIntPtr(first, IntPtr.Size))
+        Finally
+            handle.Free()
+        End Try
     End Sub
 
     <Fact>

@@ -80,8 +80,17 @@ Public Class FileOperation
         fileop.NameMappings = System.IntPtr.Zero
 
 
-        'Call the shell function
-        Dim Res = ShellInterop.ShellNativeMethods.FileOperation(fileop)
+        'Call the shell function; a 32-bit process takes the byte-packed layout.
+        Dim Res As Integer
+        If IntPtr.Size = 4 Then
+            Dim packed As New ShellInterop.ShellNativeMethods.FileOperationInfo32 With {.Owner = fileop.Owner, .Operation = fileop.Operation, .SourcePaths = fileop.SourcePaths, .TargetPaths = fileop.TargetPaths, .Flags = fileop.Flags, .ProgressTitle = fileop.ProgressTitle}
+            Res = ShellInterop.ShellNativeMethods.FileOperation(packed)
+            fileop.Aborted = packed.Aborted
+        Else
+            Res = ShellInterop.ShellNativeMethods.FileOperation(fileop)
+        End If
+        Runtime.InteropServices.Marshal.FreeHGlobal(fileop.SourcePaths)
+        Runtime.InteropServices.Marshal.FreeHGlobal(fileop.TargetPaths)
 
         ' Sent after every call, whatever its result, so shell views pick up the changes.
         ShellInterop.ShellNativeMethods.ChangeNotify(&H7FFFFFFFUI, 3UI, IntPtr.Zero, IntPtr.Zero)
@@ -135,17 +144,17 @@ Public Class FileOperation
     End Enum
 
     ''' <summary>
-    ''' Execute narrows these to 16 bits. The default set is 1 + 64 + 8192 + 16384 = 24641.
+    ''' Execute narrows these to 16 bits. The default set is 64 + 32 + 8192 + 16384 = 24672.
     ''' </summary>
     <System.Flags()> _
     Public Enum FileOperationFlags As Integer
-        AllowUndo = 1
-        MultiDestFiles = 2
-        ConfirmMouse = 4
-        Silent = 8
-        RenameOnCollision = 16
-        NoConfirmation = 32
-        WantMappingHandle = 64
+        AllowUndo = 64
+        MultiDestFiles = 1
+        ConfirmMouse = 2
+        Silent = 4
+        RenameOnCollision = 8
+        NoConfirmation = 16
+        WantMappingHandle = 32
         FilesOnly = 128
         SimpleProgress = 256
         NoConfirmMkdir = 512

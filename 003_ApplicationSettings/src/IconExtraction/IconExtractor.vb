@@ -17,8 +17,11 @@ Public Module IconExtractor
     Public Function ExtractBitmap(ByVal fileName As String, ByVal index As Integer) As Bitmap
         Try
             ' The instance handle comes from this assembly's first module, and index selects an
-            ' icon within fileName.
-            Return Bitmap.FromHicon(ExtractIconAPI(Marshal.GetHINSTANCE(System.Reflection.Assembly.GetExecutingAssembly().GetModules()(0)), fileName, index))
+            ' icon within fileName. The bitmap is a copy, so the icon handle is destroyed.
+            Dim handle As IntPtr = ExtractIconAPI(Marshal.GetHINSTANCE(System.Reflection.Assembly.GetExecutingAssembly().GetModules()(0)), fileName, index)
+            Dim result As Bitmap = Bitmap.FromHicon(handle)
+            DestroyIcon(handle.ToInt32())
+            Return result
         Catch ex As Exception
         End Try
         Return Nothing
@@ -26,7 +29,11 @@ Public Module IconExtractor
 
     Public Function LoadIcon(ByVal fileName As String, ByVal index As Integer) As Icon
         Try
-            Return Icon.FromHandle(ExtractIconAPI(Marshal.GetHINSTANCE(System.Reflection.Assembly.GetExecutingAssembly().GetModules()(0)), fileName, index))
+            ' The clone owns a copy of the icon, so the extracted handle is destroyed.
+            Dim handle As IntPtr = ExtractIconAPI(Marshal.GetHINSTANCE(System.Reflection.Assembly.GetExecutingAssembly().GetModules()(0)), fileName, index)
+            Dim result As Icon = CType(Icon.FromHandle(handle).Clone(), Icon)
+            DestroyIcon(handle.ToInt32())
+            Return result
         Catch ex As Exception
         End Try
         Return Nothing
@@ -41,11 +48,12 @@ Public Module IconExtractor
             ' Large adds 0.
             flags = CType(CInt(flags) + CInt(size), IconFlags)
             SHGetFileInfo(fileName, 256, info, infoSize, flags)
-            Dim fileIcon As Icon = Icon.FromHandle(info.IconHandle)
+            Dim fileIcon As Icon = CType(Icon.FromHandle(info.IconHandle).Clone(), Icon)
+            DestroyIcon(info.IconHandle.ToInt32())
             If savePath IsNot Nothing AndAlso savePath <> App.Text.StringTable.zn() Then
-                Dim stream As New System.IO.FileStream(savePath, System.IO.FileMode.Create)
-                fileIcon.Save(stream)
-                stream.Close()
+                Using stream As New System.IO.FileStream(savePath, System.IO.FileMode.Create)
+                    fileIcon.Save(stream)
+                End Using
             End If
             ' Every icon returned is also kept in iconCache, and nothing in this module removes
             ' entries.

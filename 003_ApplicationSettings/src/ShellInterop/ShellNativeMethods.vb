@@ -77,7 +77,7 @@ Public Class ShellNativeMethods
     ''' <summary>
     ''' info.Size must hold the structure size before the call; a nonzero return means success.
     ''' </summary>
-    <DllImport("shell32.dll", EntryPoint:="ShellExecuteEx")> _
+    <DllImport("shell32.dll", EntryPoint:="ShellExecuteEx", CharSet:=CharSet.Unicode)> _
     Public Shared Function ShellExecuteEx(ByRef info As ShellNativeMethods.ShellExecuteInfo) As Integer : End Function
 
     ''' <summary>
@@ -85,6 +85,9 @@ Public Class ShellNativeMethods
     ''' </summary>
     <DllImport("shell32.dll", EntryPoint:="SHFileOperation", CharSet:=CharSet.Unicode)> _
     Public Shared Function FileOperation(ByRef info As ShellNativeMethods.FileOperationInfo) As Integer : End Function
+
+    <DllImport("shell32.dll", EntryPoint:="SHFileOperation", CharSet:=CharSet.Unicode)> _
+    Public Shared Function FileOperation(ByRef info As ShellNativeMethods.FileOperationInfo32) As Integer : End Function
 
     <DllImport("shell32.dll", EntryPoint:="SHChangeNotify")> _
     Public Shared Sub ChangeNotify(ByVal eventId As UInteger, ByVal flags As UInteger, ByVal item1 As IntPtr, ByVal item2 As IntPtr) : End Sub
@@ -99,7 +102,7 @@ Public Class ShellNativeMethods
     <DllImport("shell32.dll", EntryPoint:="SHAddToRecentDocs")> _
     Public Shared Sub AddToRecentDocs(ByVal flags As UInteger, <MarshalAs(UnmanagedType.LPWStr)> ByVal path As String) : End Sub
 
-    <DllImport("shell32.dll", EntryPoint:="SHInvokePrinterCommand")> _
+    <DllImport("shell32.dll", EntryPoint:="SHInvokePrinterCommand", CharSet:=CharSet.Unicode)> _
     Public Shared Function InvokePrinterCommand(ByVal owner As IntPtr, ByVal action As UInteger, <MarshalAs(UnmanagedType.LPWStr)> ByVal printer As String, <MarshalAs(UnmanagedType.LPWStr)> ByVal extra As String, ByVal modal As Integer) As Integer : End Function
 
 #Region "Structures & Enums"
@@ -136,20 +139,27 @@ Public Class ShellNativeMethods
 
 
     ''' <summary>
-    ''' Explicit layout models the native union. Value at offset 0 tells which of the overlapping
-    ''' fields at offset 4 holds the string.
+    ''' Value tells which of the overlapping fields of Data holds the string. Data is aligned as a
+    ''' pointer, so it starts at offset 4 in a 32-bit process and at 8 in a 64-bit one.
     ''' </summary>
-    <StructLayout(LayoutKind.Explicit)> _
+    <StructLayout(LayoutKind.Sequential)> _
     Public Structure StrRet
-        <FieldOffset(0)> _
         Public Value As UInteger
-        <FieldOffset(4)> _
+        Public Data As StrRetData
+    End Structure
+
+    ''' <summary>
+    ''' The native union: a pointer, an offset, or 260 bytes of inline text.
+    ''' </summary>
+    <StructLayout(LayoutKind.Explicit, Size:=260)> _
+    Public Structure StrRetData
+        <FieldOffset(0)> _
         Public OleString As IntPtr   'LPOLESTR
-        <FieldOffset(4)> _
+        <FieldOffset(0)> _
         Public Text As IntPtr   'LPSTR
-        <FieldOffset(4)> _
+        <FieldOffset(0)> _
         Public Offset As UInteger 'UINT
-        <FieldOffset(4)> _
+        <FieldOffset(0)> _
         Public Buffer As IntPtr
     End Structure
 
@@ -209,6 +219,23 @@ Public Class ShellNativeMethods
         <MarshalAs(UnmanagedType.LPWStr)> _
         Public ProgressTitle As String
         'LPCTSTR lpszProgressTitle; /* Only used with FOF_SIMPLEPROGRESS. */
+    End Structure
+
+    ''' <summary>
+    ''' FileOperationInfo as a 32-bit process lays it out: byte-packed, so Aborted follows Flags at
+    ''' once.
+    ''' </summary>
+    <StructLayout(LayoutKind.Sequential, CharSet:=CharSet.Unicode, Pack:=1)> _
+    Public Structure FileOperationInfo32
+        Public Owner As IntPtr
+        Public Operation As UInteger
+        Public SourcePaths As IntPtr
+        Public TargetPaths As IntPtr
+        Public Flags As UShort
+        Public Aborted As Integer
+        Public NameMappings As IntPtr
+        <MarshalAs(UnmanagedType.LPWStr)> _
+        Public ProgressTitle As String
     End Structure
 
     ''' <summary>
