@@ -71,17 +71,18 @@ namespace App.Strings
         #endregion
 
         /// <summary>
-        /// The base is copied into a new bitmap so the overlay is never drawn onto the caller's
-        /// base image. The overlay is drawn at 0,0 at its own size. With no base, the overlay alone
-        /// is used, and if both are null the background is cleared.
+        /// The base, or with no base the overlay alone, is copied into a new bitmap so neither the
+        /// overlay nor the border is drawn onto the caller's images. The overlay is drawn at 0,0 at
+        /// its own size. If both are null the background is cleared.
         /// </summary>
         private void LineFixImage()
         {
             lock (this)
             {
+                if (this._Line != null) { this._Line.Dispose(); }
                 if (this._EnterNormal == null)
                 {
-                    this._Line = this._Normal;
+                    this._Line = this._Normal == null ? null : new Bitmap(this._Normal);
                     // Composing also shows the result at once, even while the mouse is over the
                     // label.
                     LineFixBoder();
@@ -110,11 +111,11 @@ namespace App.Strings
         {
             lock (this)
             {
-                // Without a hover base, the hover overlay is shown alone, or nothing if it is null
-                // too.
+                // Without a hover base, a copy of the hover overlay is shown alone, or nothing if it
+                // is null too.
                 if (this._Enter == null)
                 {
-                    this._LineIsEnter = this._This;
+                    this._LineIsEnter = this._This == null ? null : new Bitmap(this._This);
                     return;
                 }
                 this._LineIsEnter = new Bitmap(this._Enter);
@@ -155,8 +156,8 @@ namespace App.Strings
             {
                 if (this._Line != null)
                 {
-                    // The lines run the full control width at y = 0 and y = Height, for example 0
-                    // and 20 on a label 20 pixels tall.
+                    // The lines run the full control width at y = 0 and y = Height - 1, for example
+                    // 0 and 19 on a label 20 pixels tall.
                     if (this.toBoder)
                     {
                         Pen p = new Pen(Color.Black, 1);
@@ -164,11 +165,12 @@ namespace App.Strings
                         try
                         {
                             g.DrawLine(p, 0, 0, this.Width, 0);
-                            g.DrawLine(p, 0, this.Height, this.Width, this.Height);
+                            g.DrawLine(p, 0, this.Height - 1, this.Width, this.Height - 1);
                         }
                         finally
                         {
                             if (g != null) { ((IDisposable)g).Dispose(); }
+                            p.Dispose();
                         }
                     }
                 }
@@ -188,11 +190,12 @@ namespace App.Strings
                         try
                         {
                             g.DrawLine(p, 0, 0, this.Width, 0);
-                            g.DrawLine(p, 0, this.Height, this.Width, this.Height);
+                            g.DrawLine(p, 0, this.Height - 1, this.Width, this.Height - 1);
                         }
                         finally
                         {
                             if (g != null) { ((IDisposable)g).Dispose(); }
+                            p.Dispose();
                         }
                     }
                 }

@@ -84,9 +84,17 @@ public class AppStringsTests
             label.SetDrawBorder(true);
             Bitmap overlay = Solid(Color.White, 10);
             label.SetOverlayImage(overlay);
-            Assert.Same(overlay, label.BackgroundImage);
-            Assert.Equal(Color.Black.ToArgb(), overlay.GetPixel(5, 0).ToArgb());
-            Assert.Equal(Color.White.ToArgb(), overlay.GetPixel(5, 2).ToArgb());
+            Bitmap shown = (Bitmap)label.BackgroundImage;
+            Assert.Equal(Color.Black.ToArgb(), shown.GetPixel(5, 0).ToArgb());
+            Assert.Equal(Color.Black.ToArgb(), shown.GetPixel(5, 4).ToArgb());
+            Assert.Equal(Color.White.ToArgb(), shown.GetPixel(5, 2).ToArgb());
+            Assert.Equal(Color.White.ToArgb(), overlay.GetPixel(5, 0).ToArgb());
+
+            Bitmap hoverOverlay = Solid(Color.White, 10);
+            label.SetHoverOverlayImage(hoverOverlay);
+            Raise(label, "OnMouseEnter");
+            Assert.Equal(Color.Black.ToArgb(), ((Bitmap)label.BackgroundImage).GetPixel(5, 4).ToArgb());
+            Assert.Equal(Color.White.ToArgb(), hoverOverlay.GetPixel(5, 0).ToArgb());
             label.SetOverlayImage(null);
             Assert.Null(label.BackgroundImage);
         }
