@@ -11,7 +11,7 @@ namespace DevExpress.XtraBars.Docking
     public enum DockingStyle { Float, Top, Bottom, Left, Right, Fill }
 
     /// <summary>The values are fixed: the program stores them as numbers.</summary>
-    public enum DockVisibility { Visible = 0, AutoHide = 1, Hidden = 2 }
+    public enum DockVisibility { Visible = 0, Hidden = 1, AutoHide = 2 }
 
     /// <summary>Keeps the settings of the docking; the panels place themselves.</summary>
     public class DockManager : Component, ISupportInitialize

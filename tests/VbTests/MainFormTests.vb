@@ -82,7 +82,7 @@ Public Class MainFormTests
 
     <Fact>
     Public Sub ClosingSavesNotesBoundsAndPaneAndTheNextStartRestoresThem()
-        u.ConfigStore.__naa76da1bbe4c1999d2327cb5(ResourceStrings.ό(), "1")
+        u.ConfigStore.__naa76da1bbe4c1999d2327cb5(ResourceStrings.ό(), CInt(DockVisibility.AutoHide).ToString())
         u.ConfigStore.__naa76da1bbe4c1999d2327cb5(ResourceStrings.ώ(), "220")
         Using form As MainApp.Shell.MainForm = NewMainForm()
             Assert.Equal(DockVisibility.AutoHide, Part(Of DockPanel)(form, "m_dock3").Visibility)

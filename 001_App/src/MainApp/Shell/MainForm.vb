@@ -87,12 +87,13 @@ Partial Public Class MainForm
             Dim width As Integer = u.ConfigStore.__n150650dd8a145139e4d3681d(ResourceStrings.ύ(), 930)
             Dim height As Integer = u.ConfigStore.__n150650dd8a145139e4d3681d(ResourceStrings.ώ(), 170)
             Me.m_dock3.Size = New System.Drawing.Size(width, height)
-            ' A stored 0 gives Visible and a stored 1 gives AutoHide; any other value also gives
-            ' Visible. An error is only reported, and whatever was set before it stays.
+            ' A stored 0 gives Visible and a stored AutoHide gives AutoHide; any other value, Hidden
+            ' among them, also gives Visible. An error is only reported, and whatever was set before
+            ' it stays.
             Dim visibility As Integer = u.ConfigStore.__n150650dd8a145139e4d3681d(ResourceStrings.ό(), 0)
             If visibility = 0 Then
                 Me.m_dock3.Visibility = DevExpress.XtraBars.Docking.DockVisibility.Visible
-            ElseIf visibility = 1 Then
+            ElseIf visibility = DevExpress.XtraBars.Docking.DockVisibility.AutoHide Then
                 Me.m_dock3.Visibility = DevExpress.XtraBars.Docking.DockVisibility.AutoHide
             Else
                 Me.m_dock3.Visibility = DevExpress.XtraBars.Docking.DockVisibility.Visible
@@ -283,6 +284,7 @@ Partial Public Class MainForm
     Private Sub OnBarButtonItemHelpAbout(ByVal obj As Object, ByVal args As DevExpress.XtraBars.ItemClickEventArgs)
         Dim form As Form = New o.SettingsForm()
         form.ShowDialog()
+        form.Dispose()
     End Sub
     Private Sub OnLaunchWishForm(ByVal s As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
         Dim what As DialogResult = u.AppState.__n50399c5699fb033d026dcd8a(ResourceStrings.σ())
