@@ -497,7 +497,8 @@ partial class Module1
 
     /// <summary>
     /// The array is null-terminated with 4-byte pointer slots. A null text returns the array
-    /// unchanged; a failed allocation or copy returns null.
+    /// unchanged; a failed allocation returns null, as does a failed copy into a new array, which
+    /// is then freed; a failed copy into a grown array returns it without the text.
     /// </summary>
     internal unsafe static char** AppendStringToArray(char** array, char* text)
     {
@@ -517,6 +518,7 @@ partial class Module1
             created[0] = first;
             if (first == null)
             {
+                FreeMemory((void*)created);
                 return null;
             }
             created[1] = null;
@@ -538,7 +540,7 @@ partial class Module1
         grown[count] = copy;
         if (copy == null)
         {
-            return null;
+            return grown;
         }
         grown[count + 1] = null;
         return grown;
