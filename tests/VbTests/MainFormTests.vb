@@ -3,7 +3,7 @@ Imports DevExpress.XtraBars.Docking
 Imports Navigation
 
 Public Class MainFormTests
-    Private ReadOnly notesPath As String = u.AppConstants.__n49958ca2e72a5dc877c0fa9f()
+    Private ReadOnly notesPath As String = u.AppConstants.NotesFilePath()
 
     Public Sub New()
         If IO.File.Exists(notesPath) Then IO.File.Delete(notesPath)
@@ -66,7 +66,7 @@ Public Class MainFormTests
         IO.File.WriteAllLines(notesPath, {"one", "two"})
         Using form As MainApp.Shell.MainForm = NewMainForm()
             Dim pane As DockPanel = Part(Of DockPanel)(form, "m_dock3")
-            Assert.Equal(2, Part(Of o.DataPanel)(form, "m_consoleForm").__n8ec051a8bbae1cb1d97e69d2())
+            Assert.Equal(2, Part(Of o.DataPanel)(form, "m_consoleForm").NoteCount())
             Assert.Equal(ResourceStrings.Ј(), pane.Text)
             Dim asked As List(Of Type) = Answer(DialogResult.No)
             Click(Part(Of DevExpress.XtraBars.Ribbon.RibbonControl)(form, "m_Ribbon"), ResourceStrings.eu())
@@ -82,8 +82,8 @@ Public Class MainFormTests
 
     <Fact>
     Public Sub ClosingSavesNotesBoundsAndPaneAndTheNextStartRestoresThem()
-        u.ConfigStore.__naa76da1bbe4c1999d2327cb5(ResourceStrings.ό(), CInt(DockVisibility.AutoHide).ToString())
-        u.ConfigStore.__naa76da1bbe4c1999d2327cb5(ResourceStrings.ώ(), "220")
+        u.ConfigStore.SetValue(ResourceStrings.ό(), CInt(DockVisibility.AutoHide).ToString())
+        u.ConfigStore.SetValue(ResourceStrings.ώ(), "220")
         Using form As MainApp.Shell.MainForm = NewMainForm()
             Assert.Equal(DockVisibility.AutoHide, Part(Of DockPanel)(form, "m_dock3").Visibility)
             Assert.Equal(New Size(930, 220), Part(Of DockPanel)(form, "m_dock3").Size)
@@ -97,9 +97,9 @@ Public Class MainFormTests
         Assert.Equal({"kept"}, IO.File.ReadAllLines(notesPath))
         Using form As MainApp.Shell.MainForm = NewMainForm()
             Assert.Equal(New Rectangle(70, 80, 700, 500), form.Bounds)
-            Assert.Equal(1, Part(Of o.DataPanel)(form, "m_consoleForm").__n8ec051a8bbae1cb1d97e69d2())
+            Assert.Equal(1, Part(Of o.DataPanel)(form, "m_consoleForm").NoteCount())
         End Using
-        u.ConfigStore.__naa76da1bbe4c1999d2327cb5(ResourceStrings.χ(), CInt(FormWindowState.Maximized).ToString())
+        u.ConfigStore.SetValue(ResourceStrings.χ(), CInt(FormWindowState.Maximized).ToString())
         Using form As MainApp.Shell.MainForm = NewMainForm()
             Assert.Equal(FormWindowState.Maximized, form.WindowState)
         End Using
@@ -118,8 +118,8 @@ Public Class MainFormTests
 
     <Fact>
     Public Sub StoredSettingsThatAreNoNumbersAreReportedAndTheDefaultsStay()
-        u.ConfigStore.__naa76da1bbe4c1999d2327cb5(ResourceStrings.ψ(), "wide")
-        u.ConfigStore.__naa76da1bbe4c1999d2327cb5(ResourceStrings.ύ(), "wide")
+        u.ConfigStore.SetValue(ResourceStrings.ψ(), "wide")
+        u.ConfigStore.SetValue(ResourceStrings.ύ(), "wide")
         Dim logged As Long = LogLength()
         Using form As MainApp.Shell.MainForm = NewMainForm()
             Assert.Equal(New Size(930, 132), Part(Of DockPanel)(form, "m_dock3").Size)
@@ -185,14 +185,14 @@ Public Class MainFormTests
     Public Sub ADisplayRequestShowsTheFirstDisplayOfThatTypeOnce()
         Using form As MainApp.Shell.MainForm = NewMainForm()
             Dim groups As NavGroup() = Part(Of NavGroup())(form, "m_pageList")
-            u.ConfigStore.__naa76da1bbe4c1999d2327cb5(NameOf(o.ConfigWatcher), GetType(NavEntry).FullName)
+            u.ConfigStore.SetValue(NameOf(o.ConfigWatcher), GetType(NavEntry).FullName)
             o.ConfigWatcher.CheckRequest(Nothing, EventArgs.Empty)
             Assert.Same(groups(1).ag(0), Shown(form))
             Assert.Same(groups(1), Part(Of DevExpress.XtraBars.Ribbon.RibbonControl)(form, "m_Ribbon").SelectedPage)
             Click(Part(Of DevExpress.XtraBars.Ribbon.RibbonControl)(form, "m_Ribbon"), groups(1).ai(2).Caption)
             o.ConfigWatcher.CheckRequest(Nothing, EventArgs.Empty)
             Assert.Same(groups(1).ag(2), Shown(form))
-            u.ConfigStore.__naa76da1bbe4c1999d2327cb5(NameOf(o.ConfigWatcher), GetType(NavHandler).FullName)
+            u.ConfigStore.SetValue(NameOf(o.ConfigWatcher), GetType(NavHandler).FullName)
             o.ConfigWatcher.CheckRequest(Nothing, EventArgs.Empty)
             Assert.Same(groups(1).ag(2), Shown(form))
         End Using

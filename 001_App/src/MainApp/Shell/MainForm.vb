@@ -5,9 +5,9 @@ Partial Public Class MainForm
     Public Sub New()
         InitializeComponent()
         Me.m_BarAndDockingController.LookAndFeel.SkinName = ResourceStrings.Ό()
-        Me.m_consoleForm.MG(New System.EventHandler(AddressOf m_consoleForm_MessageAdded))
-        Me.m_consoleForm.ME(u.AppConstants.__n49958ca2e72a5dc877c0fa9f())
-        o.PanelRegistry.pE(Me.m_consoleForm)
+        Me.m_consoleForm.AddNotesShownHandler(New System.EventHandler(AddressOf m_consoleForm_MessageAdded))
+        Me.m_consoleForm.LoadNotes(u.AppConstants.NotesFilePath())
+        o.PanelRegistry.Register(Me.m_consoleForm)
         Me.m_dock3.HideImmediately()
         Dim titleFormat As String = ResourceStrings.Љ()
         Dim titleArgs As Object() = New Object(3) {}
@@ -16,9 +16,9 @@ Partial Public Class MainForm
         titleArgs(2) = ResourceStrings.Ћ()
         titleArgs(3) = ResourceStrings.Ќ()
         Me.Text = String.Format(titleFormat, titleArgs)
-        u.AppState.__nb5649c14bc8c83a12eceb4bb = Me
-        o.BackgroundTasks.__n3992d774a594668a20d1216e()
-        o.SessionManager.__n1a0f0970417dae190017e5fc(New System.EventHandler(AddressOf OnSessionChanged))
+        u.AppState.MainWindow = Me
+        o.BackgroundTasks.Start()
+        o.SessionManager.AddChangedHandler(New System.EventHandler(AddressOf OnSessionChanged))
         Me.m_Ribbon.Pages.Clear()
         Me.m_pageList = NavigationBuilder.BuildGroups()
         For Each nav As NavGroup In Me.m_pageList
@@ -32,7 +32,7 @@ Partial Public Class MainForm
         For Each nav As NavGroup In Me.m_pageList
             nav.b3(New System.EventHandler(Of PageEventArgs)(AddressOf OnRunChanged))
         Next
-        Me.m_panel1.BackColor = u.AppConstants.__n5929a153adbb8714061fe89c
+        Me.m_panel1.BackColor = u.AppConstants.PanelBackColor
         AddHandler Me.Shown, New System.EventHandler(AddressOf OnShown)
         AddHandler Me.FormClosed, New System.Windows.Forms.FormClosedEventHandler(AddressOf OnFormClosed)
         ' StartPosition is Manual in the designer, so the stored Location is used as is.
@@ -42,18 +42,18 @@ Partial Public Class MainForm
         ' does not hold.
         Me.m_StatusBar.AutoSize = False
         Me.m_StatusBar.Height = 50
-        o.ConfigWatcher.__n879f954eda8169ee1e3e25f0()
+        o.ConfigWatcher.Start()
         ' Replaces the designer size of the notes pane (930 x 132) with the stored size, or 930 x
         ' 170 when nothing is stored.
         Me.SetMessageWindowSize()
-        o.ConfigWatcher.__n908cb12e3e020ee3076c0bae(New System.EventHandler(AddressOf OnMessageClicked))
+        o.ConfigWatcher.AddRequestedHandler(New System.EventHandler(AddressOf OnMessageClicked))
     End Sub
 
     ''' <summary>
     ''' The caption shows one of two texts, depending on whether the panel's count is above zero.
     ''' </summary>
     Private Sub m_consoleForm_MessageAdded(ByVal s As Object, ByVal e As System.EventArgs)
-        If m_consoleForm.__n8ec051a8bbae1cb1d97e69d2() > 0 Then
+        If m_consoleForm.NoteCount() > 0 Then
             Me.m_dock3.Text = ResourceStrings.Ј()
         Else
             Me.m_dock3.Text = ResourceStrings.ε()
@@ -84,13 +84,13 @@ Partial Public Class MainForm
     End Sub
     Private Sub SetMessageWindowSize()
         Try
-            Dim width As Integer = u.ConfigStore.__n150650dd8a145139e4d3681d(ResourceStrings.ύ(), 930)
-            Dim height As Integer = u.ConfigStore.__n150650dd8a145139e4d3681d(ResourceStrings.ώ(), 170)
+            Dim width As Integer = u.ConfigStore.GetInteger(ResourceStrings.ύ(), 930)
+            Dim height As Integer = u.ConfigStore.GetInteger(ResourceStrings.ώ(), 170)
             Me.m_dock3.Size = New System.Drawing.Size(width, height)
             ' A stored 0 gives Visible and a stored AutoHide gives AutoHide; any other value, Hidden
             ' among them, also gives Visible. An error is only reported, and whatever was set before
             ' it stays.
-            Dim visibility As Integer = u.ConfigStore.__n150650dd8a145139e4d3681d(ResourceStrings.ό(), 0)
+            Dim visibility As Integer = u.ConfigStore.GetInteger(ResourceStrings.ό(), 0)
             If visibility = 0 Then
                 Me.m_dock3.Visibility = DevExpress.XtraBars.Docking.DockVisibility.Visible
             ElseIf visibility = DevExpress.XtraBars.Docking.DockVisibility.AutoHide Then
@@ -140,8 +140,8 @@ Partial Public Class MainForm
         Me.Activate()
         ' The value is read before it is overwritten, so m_canExit reflects what the previous run
         ' left under this key.
-        Me.m_canExit = u.ConfigStore.__nd477058861c879002a6dc907(ResourceStrings.Є())
-        u.ConfigStore.__naa76da1bbe4c1999d2327cb5(ResourceStrings.Є(), ResourceStrings.Ѕ())
+        Me.m_canExit = u.ConfigStore.GetBoolean(ResourceStrings.Є())
+        u.ConfigStore.SetValue(ResourceStrings.Є(), ResourceStrings.Ѕ())
     End Sub
     Private Shared Sub WatchForKnownExitErrorThread()
         ' A new Thread is a foreground thread by default, so the process keeps running until this
@@ -156,12 +156,12 @@ Partial Public Class MainForm
             If Watchdog Is Nothing Then
                 Watchdog = AddressOf WatchForKnownExitError
             End If
-            o.ModalRunner.IA(Nothing, what, Watchdog)
+            o.ModalRunner.Run(Nothing, what, Watchdog)
         Catch exc As Exception
             ErrorReporter.dd(exc)
         End Try
         ' Runs whether or not the call above threw.
-        u.AppState.__n2e47d2b0954699c1426e4e71(ResourceStrings.υ(), ResourceStrings.φ())
+        u.AppState.ShowMessage(ResourceStrings.υ(), ResourceStrings.φ())
     End Sub
 
     ''' <summary>
@@ -169,9 +169,9 @@ Partial Public Class MainForm
     ''' options dialog keeps the application running and returns False.
     ''' </summary>
     Private Shared Function KnownExit() As Boolean
-        If Not o.SessionManager.__n6e230f9a633ffc94ee357763() AndAlso o.SessionManager.__ndffc5883aeb580c84ea339b2() <= 0 Then
-            If u.AppState.__n50399c5699fb033d026dcd8a(ResourceStrings.Ђ()) = DialogResult.Yes Then
-                If o.OptionsDialog.Ml() <> DialogResult.OK Then
+        If Not o.SessionManager.StopAll() AndAlso o.SessionManager.RunningCount() <= 0 Then
+            If u.AppState.AskYesNo(ResourceStrings.Ђ()) = DialogResult.Yes Then
+                If o.OptionsDialog.ShowModal() <> DialogResult.OK Then
                     System.Windows.Forms.Application.Exit()
                     Return True
                 End If
@@ -190,11 +190,11 @@ Partial Public Class MainForm
         Microsoft.Win32.Registry.CurrentConfig.Close()
         ' Writes the same target as Save, so closing saves the panel without an explicit Save
         ' call.
-        Me.m_consoleForm.__nd30e26ff1ddae5f236ac2ca9(u.AppConstants.__n49958ca2e72a5dc877c0fa9f())
+        Me.m_consoleForm.SaveNotes(u.AppConstants.NotesFilePath())
 
-        o.LogCloser.gM()
+        o.LogCloser.Close()
 
-        o.BackgroundTasks.ps()
+        o.BackgroundTasks.[Stop]()
     End Sub
     Private Sub OnRunChanged(ByVal sender As Object, ByVal selection As PageEventArgs)
         Me.HandleSelectedRunChanged(selection.am)
@@ -237,13 +237,13 @@ Partial Public Class MainForm
     Private Sub OnFormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
         Dim ok As Boolean = Not Me.m_canExit
         If Not ok Then
-            o.SessionManager.__n6e230f9a633ffc94ee357763()
+            o.SessionManager.StopAll()
         End If
-        ' The clear and gM steps run only when gQ is true and the answer is anything but Yes.
-        If o.DocumentSet.gQ() AndAlso _
-           u.AppState.__n50399c5699fb033d026dcd8a(ResourceStrings.Ё()) <> DialogResult.Yes Then
-            o.DocumentSet.__n8945f8909dea8eaa8ebab8a6()
-            o.DocumentSet.gM()
+        ' Clear and RefreshPanels run only when HasNotes is true and the answer is anything but Yes.
+        If o.DocumentSet.HasNotes() AndAlso _
+           u.AppState.AskYesNo(ResourceStrings.Ё()) <> DialogResult.Yes Then
+            o.DocumentSet.Clear()
+            o.DocumentSet.RefreshPanels()
         End If
         ' Runs on every close path, after the prompts.
         Me.SavePositionSettings()
@@ -252,30 +252,30 @@ Partial Public Class MainForm
         ' Bounds are stored only in the Normal state, so a maximized window keeps the last normal
         ' bounds for the next run.
         If Me.WindowState = FormWindowState.Normal Then
-            u.ConfigStore.__naa76da1bbe4c1999d2327cb5(ResourceStrings.ϊ(), MyBase.Location.X.ToString())
-            u.ConfigStore.__naa76da1bbe4c1999d2327cb5(ResourceStrings.ϋ(), MyBase.Location.Y.ToString())
-            u.ConfigStore.__naa76da1bbe4c1999d2327cb5(ResourceStrings.ψ(), MyBase.Width.ToString())
-            u.ConfigStore.__naa76da1bbe4c1999d2327cb5(ResourceStrings.ω(), MyBase.Height.ToString())
+            u.ConfigStore.SetValue(ResourceStrings.ϊ(), MyBase.Location.X.ToString())
+            u.ConfigStore.SetValue(ResourceStrings.ϋ(), MyBase.Location.Y.ToString())
+            u.ConfigStore.SetValue(ResourceStrings.ψ(), MyBase.Width.ToString())
+            u.ConfigStore.SetValue(ResourceStrings.ω(), MyBase.Height.ToString())
         End If
         ' Minimized is never stored. A window closed while maximized stores 2 and opens maximized
         ' next time.
         If Me.WindowState <> FormWindowState.Minimized Then
-            u.ConfigStore.__naa76da1bbe4c1999d2327cb5(ResourceStrings.χ(), CInt(Me.WindowState).ToString())
+            u.ConfigStore.SetValue(ResourceStrings.χ(), CInt(Me.WindowState).ToString())
         End If
-        u.ConfigStore.__naa76da1bbe4c1999d2327cb5(ResourceStrings.ό(), CInt(Me.m_dock3.Visibility).ToString())
-        u.ConfigStore.__naa76da1bbe4c1999d2327cb5(ResourceStrings.ύ(), (Me.m_dock3.Size.Width).ToString())
-        u.ConfigStore.__naa76da1bbe4c1999d2327cb5(ResourceStrings.ώ(), (Me.m_dock3.Size.Height).ToString())
-        u.ConfigStore.__n1ec54301a0cff4ce0f5ebc03()
+        u.ConfigStore.SetValue(ResourceStrings.ό(), CInt(Me.m_dock3.Visibility).ToString())
+        u.ConfigStore.SetValue(ResourceStrings.ύ(), (Me.m_dock3.Size.Width).ToString())
+        u.ConfigStore.SetValue(ResourceStrings.ώ(), (Me.m_dock3.Size.Height).ToString())
+        u.ConfigStore.Flush()
     End Sub
     Private Sub SetLastPositionFromSettings()
         Try
             ' A missing value gives 0, which is FormWindowState.Normal. Without stored bounds, the
             ' window opens at 938 x 663 at (50, 50).
-            MyBase.WindowState = CType(u.ConfigStore.__n150650dd8a145139e4d3681d(ResourceStrings.χ(), 0), System.Windows.Forms.FormWindowState)
+            MyBase.WindowState = CType(u.ConfigStore.GetInteger(ResourceStrings.χ(), 0), System.Windows.Forms.FormWindowState)
             If Me.WindowState = FormWindowState.Normal Then
-                Me.Width = u.ConfigStore.__n150650dd8a145139e4d3681d(ResourceStrings.ψ(), 938)
-                Me.Height = u.ConfigStore.__n150650dd8a145139e4d3681d(ResourceStrings.ω(), 663)
-                Me.Location = New System.Drawing.Point(u.ConfigStore.__n150650dd8a145139e4d3681d(ResourceStrings.ϊ(), 50), u.ConfigStore.__n150650dd8a145139e4d3681d(ResourceStrings.ϋ(), 50))
+                Me.Width = u.ConfigStore.GetInteger(ResourceStrings.ψ(), 938)
+                Me.Height = u.ConfigStore.GetInteger(ResourceStrings.ω(), 663)
+                Me.Location = New System.Drawing.Point(u.ConfigStore.GetInteger(ResourceStrings.ϊ(), 50), u.ConfigStore.GetInteger(ResourceStrings.ϋ(), 50))
             End If
         Catch err As System.Exception
             ErrorReporter.dd(err)
@@ -287,40 +287,40 @@ Partial Public Class MainForm
         form.Dispose()
     End Sub
     Private Sub OnLaunchWishForm(ByVal s As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
-        Dim what As DialogResult = u.AppState.__n50399c5699fb033d026dcd8a(ResourceStrings.σ())
+        Dim what As DialogResult = u.AppState.AskYesNo(ResourceStrings.σ())
         If what = DialogResult.Yes Then
             Dim info As String = ResourceStrings.τ()
             ' The delegate is created once and reused in a shared field.
             If m_setDisplayWatchdog Is Nothing Then
                 m_setDisplayWatchdog = AddressOf LaunchWishFormThread
             End If
-            o.ModalRunner.IA(Nothing, info, m_setDisplayWatchdog)
-            u.AppState.__n2e47d2b0954699c1426e4e71(ResourceStrings.υ(), ResourceStrings.φ())
+            o.ModalRunner.Run(Nothing, info, m_setDisplayWatchdog)
+            u.AppState.ShowMessage(ResourceStrings.υ(), ResourceStrings.φ())
         End If
     End Sub
     Private Sub OnBarButtonClearNotes(ByVal s As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
-        Dim what As DialogResult = u.AppState.__n50399c5699fb033d026dcd8a(ResourceStrings.ς())
+        Dim what As DialogResult = u.AppState.AskYesNo(ResourceStrings.ς())
         If what = DialogResult.Yes Then
-            o.DocumentSet.__n8945f8909dea8eaa8ebab8a6()
+            o.DocumentSet.Clear()
         End If
     End Sub
     Private Sub OnBarButtonItemExit(ByVal sender As Object, ByVal args As DevExpress.XtraBars.ItemClickEventArgs)
         Me.Close()
     End Sub
     Private Sub OnBarButtonItemLogOff(ByVal sender As Object, ByVal args As DevExpress.XtraBars.ItemClickEventArgs)
-        k.SessionControl.__ne30b35860c1937b8b4ea2e5b(k.SessionControl.ExitMode.LogOff)
+        k.SessionControl.EndSession(k.SessionControl.ExitMode.LogOff)
         Me.Close()
     End Sub
     Private Sub OnBarButtonItemReboot(ByVal sender As Object, ByVal args As DevExpress.XtraBars.ItemClickEventArgs)
-        k.SessionControl.__ne30b35860c1937b8b4ea2e5b(k.SessionControl.ExitMode.Reboot)
+        k.SessionControl.EndSession(k.SessionControl.ExitMode.Reboot)
         Me.Close()
     End Sub
     Private Sub OnBarButtonItemShutDown(ByVal sender As Object, ByVal args As DevExpress.XtraBars.ItemClickEventArgs)
-        k.SessionControl.__ne30b35860c1937b8b4ea2e5b(k.SessionControl.ExitMode.ShutDown)
+        k.SessionControl.EndSession(k.SessionControl.ExitMode.ShutDown)
         Me.Close()
     End Sub
     Private Sub m_changeLookAndFeel_ItemClick(ByVal obj As System.Object, ByVal args As DevExpress.XtraBars.ItemClickEventArgs)
-        o.OptionsDialog.Ml()
+        o.OptionsDialog.ShowModal()
     End Sub
     Private Sub M_timer1_Tick(ByVal sender As Object, ByVal e As System.EventArgs)
         Me.OnTimeChanged()
@@ -341,7 +341,7 @@ Partial Public Class MainForm
 
     End Sub
     Public Sub Save() Implements F.ISaveable.Save
-        Me.m_consoleForm.__nd30e26ff1ddae5f236ac2ca9(u.AppConstants.__n49958ca2e72a5dc877c0fa9f())
+        Me.m_consoleForm.SaveNotes(u.AppConstants.NotesFilePath())
     End Sub
     Private Sub OnNotesAreaCLicked(ByVal obj As System.Object, ByVal args As System.EventArgs)
         Me.OnTimerTick()
@@ -374,10 +374,10 @@ Partial Public Class MainForm
     Private Shared Sub WatchForKnownExitError()
         ' Pending messages are handled before the launcher starts.
         System.Windows.Forms.Application.DoEvents()
-        Call New k.Launcher(String.Format(ResourceStrings.dx(), ResourceStrings.dy(), u.AppConstants.__naab9d1dd2a6ecfce783dd49f, u.AppConstants.__n3907db9dea43b11c69ee1fcd)).Launch()
+        Call New k.Launcher(String.Format(ResourceStrings.dx(), ResourceStrings.dy(), u.AppConstants.StartupPath, u.AppConstants.ProductVersion)).Launch()
     End Sub
     Private Shared Sub LaunchWishFormThread()
-        Call New k.Launcher(String.Format(ResourceStrings.dx(), ResourceStrings.dy(), u.AppConstants.__naab9d1dd2a6ecfce783dd49f, u.AppConstants.__n3907db9dea43b11c69ee1fcd)).Launch()
+        Call New k.Launcher(String.Format(ResourceStrings.dx(), ResourceStrings.dy(), u.AppConstants.StartupPath, u.AppConstants.ProductVersion)).Launch()
     End Sub
 
     Private Shared Watchdog As System.Windows.Forms.MethodInvoker = Nothing

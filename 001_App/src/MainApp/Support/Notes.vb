@@ -8,19 +8,19 @@ Friend Class DocumentSet
     ''' <summary>
     ''' True when there is any note.
     ''' </summary>
-    Friend Shared Function gQ() As Boolean
+    Friend Shared Function HasNotes() As Boolean
         Return Notes.Count > 0
     End Function
 
-    Friend Shared Sub __n8945f8909dea8eaa8ebab8a6()
+    Friend Shared Sub Clear()
         Notes.Clear()
-        gM()
+        RefreshPanels()
     End Sub
 
     ''' <summary>
     ''' Shows the notes as they are now in every registered pane.
     ''' </summary>
-    Friend Shared Sub gM()
+    Friend Shared Sub RefreshPanels()
         For Each panel As DataPanel In PanelRegistry.Panels
             panel.ShowNotes()
         Next
@@ -33,7 +33,7 @@ End Class
 Friend Class PanelRegistry
     Friend Shared ReadOnly Panels As New List(Of DataPanel)
 
-    Friend Shared Sub pE(ByVal panel As DataPanel)
+    Friend Shared Sub Register(ByVal panel As DataPanel)
         Panels.Add(panel)
     End Sub
 End Class
@@ -52,24 +52,24 @@ Friend Class DataPanel
         AddHandler notesList.Click, Sub() OnClick(EventArgs.Empty)
     End Sub
 
-    Friend Sub MG(ByVal handler As EventHandler)
+    Friend Sub AddNotesShownHandler(ByVal handler As EventHandler)
         AddHandler NotesShown, handler
     End Sub
 
     ''' <summary>
     ''' Adds the notes stored in the file, if there is one, and shows them.
     ''' </summary>
-    Friend Sub [ME](ByVal path As String)
+    Friend Sub LoadNotes(ByVal path As String)
         If IO.File.Exists(path) Then DocumentSet.Notes.AddRange(IO.File.ReadAllLines(path))
         ShowNotes()
     End Sub
 
-    Friend Sub __nd30e26ff1ddae5f236ac2ca9(ByVal path As String)
+    Friend Sub SaveNotes(ByVal path As String)
         IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(path))
         IO.File.WriteAllLines(path, DocumentSet.Notes)
     End Sub
 
-    Friend Function __n8ec051a8bbae1cb1d97e69d2() As Integer
+    Friend Function NoteCount() As Integer
         Return notesList.Items.Count
     End Function
 

@@ -6,21 +6,21 @@ Friend Class SessionManager
     Private Shared running As Integer
     Private Shared Event Changed As EventHandler
 
-    Friend Shared Sub __n1a0f0970417dae190017e5fc(ByVal handler As EventHandler)
+    Friend Shared Sub AddChangedHandler(ByVal handler As EventHandler)
         AddHandler Changed, handler
     End Sub
 
     ''' <summary>
     ''' Stops every running session; True when any was running.
     ''' </summary>
-    Friend Shared Function __n6e230f9a633ffc94ee357763() As Boolean
+    Friend Shared Function StopAll() As Boolean
         If running = 0 Then Return False
         running = 0
         RaiseEvent Changed(Nothing, EventArgs.Empty)
         Return True
     End Function
 
-    Friend Shared Function __ndffc5883aeb580c84ea339b2() As Integer
+    Friend Shared Function RunningCount() As Integer
         Return running
     End Function
 End Class
@@ -31,11 +31,11 @@ End Class
 Friend Class BackgroundTasks
     Friend Shared Running As Boolean
 
-    Friend Shared Sub __n3992d774a594668a20d1216e()
+    Friend Shared Sub Start()
         Running = True
     End Sub
 
-    Friend Shared Sub ps()
+    Friend Shared Sub [Stop]()
         Running = False
     End Sub
 End Class
@@ -48,12 +48,12 @@ Friend Class ConfigWatcher
     Private Shared ReadOnly poll As New Timer() With {.Interval = 500}
     Private Shared Event Requested As EventHandler
 
-    Friend Shared Sub __n879f954eda8169ee1e3e25f0()
+    Friend Shared Sub Start()
         AddHandler poll.Tick, AddressOf CheckRequest
         poll.Start()
     End Sub
 
-    Friend Shared Sub __n908cb12e3e020ee3076c0bae(ByVal handler As EventHandler)
+    Friend Shared Sub AddRequestedHandler(ByVal handler As EventHandler)
         AddHandler Requested, handler
     End Sub
 
@@ -79,7 +79,7 @@ End Class
 Friend Class ModalRunner
     Inherits Form
 
-    Friend Shared Sub IA(ByVal owner As IWin32Window, ByVal text As String, ByVal invoker As MethodInvoker)
+    Friend Shared Sub Run(ByVal owner As IWin32Window, ByVal text As String, ByVal invoker As MethodInvoker)
         Using window As New ModalRunner() With {.Text = text, .ControlBox = False, .StartPosition = FormStartPosition.CenterParent, .ClientSize = New Size(320, 60)}
             window.Controls.Add(New Label() With {.Text = text, .Dock = DockStyle.Fill, .TextAlign = ContentAlignment.MiddleCenter})
             AddHandler window.Shown, Sub()
@@ -101,7 +101,7 @@ End Class
 Friend Class OptionsDialog
     Inherits Form
 
-    Friend Shared Function Ml() As DialogResult
+    Friend Shared Function ShowModal() As DialogResult
         Using dialog As New OptionsDialog()
             Return dialog.ShowDialog()
         End Using
@@ -129,7 +129,7 @@ End Class
 ''' Closes the program's log, which ErrorReporter writes.
 ''' </summary>
 Friend Class LogCloser
-    Friend Shared Sub gM()
+    Friend Shared Sub Close()
         ErrorReporter.Close()
     End Sub
 End Class
@@ -148,7 +148,7 @@ Friend Class SessionControl
 
     Private Declare Function ExitWindowsEx Lib "user32.dll" (ByVal uFlags As Integer, ByVal dwReason As Integer) As Boolean
 
-    Friend Shared Sub __ne30b35860c1937b8b4ea2e5b(ByVal mode As ExitMode)
+    Friend Shared Sub EndSession(ByVal mode As ExitMode)
         ExitWindowsEx(mode, 0)
     End Sub
 End Class
