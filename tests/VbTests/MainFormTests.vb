@@ -24,10 +24,10 @@ Public Class MainFormTests
         start.GetType().GetMethod("OnCreateMainForm", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(start, Nothing)
         Using form As MainApp.Shell.MainForm = Part(Of MainApp.Shell.MainForm)(start, "MainForm")
             Dim groups As NavGroup() = Part(Of NavGroup())(form, "m_pageList")
-            Assert.Equal(New Integer() {9, 8, 6, 10}, groups.Select(Function(g) g.ag.Length).ToArray())
+            Assert.Equal(New Integer() {9, 8, 6, 10}, groups.Select(Function(g) g.Items.Length).ToArray())
             Assert.Equal(4, Part(Of DevExpress.XtraBars.Ribbon.RibbonControl)(form, "m_Ribbon").Pages.Count)
-            Assert.Same(groups(0).ag(0), Shown(form))
-            Assert.Same(groups(0).ag(0).AF()(0), groups(0).ag(0).Controls.OfType(Of NavHandler)().Single())
+            Assert.Same(groups(0).Items(0), Shown(form))
+            Assert.Same(groups(0).Items(0).GetHandlers()(0), groups(0).Items(0).Controls.OfType(Of NavHandler)().Single())
             Assert.Equal(3, SplashScreen.SplashForm.GetProgressTextLength())
         End Using
     End Sub
@@ -38,27 +38,27 @@ Public Class MainFormTests
             Dim ribbon As DevExpress.XtraBars.Ribbon.RibbonControl = Part(Of DevExpress.XtraBars.Ribbon.RibbonControl)(form, "m_Ribbon")
             Dim group As NavGroup = Part(Of NavGroup())(form, "m_pageList")(0)
             Click(ribbon, App.Resources.EncodedStringTable.ReadText05())
-            Assert.Same(group.ag(1), Shown(form))
-            Assert.True(group.ai(1).Down)
-            Assert.False(group.ai(0).Down)
+            Assert.Same(group.Items(1), Shown(form))
+            Assert.True(group.Buttons(1).Down)
+            Assert.False(group.Buttons(0).Down)
             Click(ribbon, App.Resources.EncodedStringTable.ReadText03())
-            Assert.Same(group.ag(0), Shown(form))
-            Assert.Single(group.ag(0).Controls.OfType(Of NavHandler)())
-            Assert.False(group.ai(1).Down)
+            Assert.Same(group.Items(0), Shown(form))
+            Assert.Single(group.Items(0).Controls.OfType(Of NavHandler)())
+            Assert.False(group.Buttons(1).Down)
         End Using
     End Sub
 
     <Fact>
     Public Sub EntriesShowTheirIconTitleAndWidgets()
-        Dim entries As NavItem = NavigationBuilder.BuildGroups()(1).ag(2)
+        Dim entries As NavItem = NavigationBuilder.BuildGroups()(1).Items(2)
         entries.Size = New Size(600, 400)
-        entries.Aj()
-        Dim entry As NavEntry = CType(entries.AF()(0), NavEntry)
+        entries.LayoutHandlers()
+        Dim entry As NavEntry = CType(entries.GetHandlers()(0), NavEntry)
         Assert.Equal(App.Resources.EncodedStringTable.ReadText31(), entry.headerBar.Controls(0).Text)
         Assert.NotNull(entry.headerBar.Image)
         Assert.Equal(9, entry.Controls.Count)
         Assert.Equal(4, entries.Controls.Count)
-        Assert.Equal(entries.AF()(0).Bottom, entries.AF()(1).Top)
+        Assert.Equal(entries.GetHandlers()(0).Bottom, entries.GetHandlers()(1).Top)
     End Sub
 
     <Fact>
@@ -187,14 +187,14 @@ Public Class MainFormTests
             Dim groups As NavGroup() = Part(Of NavGroup())(form, "m_pageList")
             u.ConfigStore.SetValue(NameOf(o.ConfigWatcher), GetType(NavEntry).FullName)
             o.ConfigWatcher.CheckRequest(Nothing, EventArgs.Empty)
-            Assert.Same(groups(1).ag(0), Shown(form))
+            Assert.Same(groups(1).Items(0), Shown(form))
             Assert.Same(groups(1), Part(Of DevExpress.XtraBars.Ribbon.RibbonControl)(form, "m_Ribbon").SelectedPage)
-            Click(Part(Of DevExpress.XtraBars.Ribbon.RibbonControl)(form, "m_Ribbon"), groups(1).ai(2).Caption)
+            Click(Part(Of DevExpress.XtraBars.Ribbon.RibbonControl)(form, "m_Ribbon"), groups(1).Buttons(2).Caption)
             o.ConfigWatcher.CheckRequest(Nothing, EventArgs.Empty)
-            Assert.Same(groups(1).ag(2), Shown(form))
+            Assert.Same(groups(1).Items(2), Shown(form))
             u.ConfigStore.SetValue(NameOf(o.ConfigWatcher), GetType(NavHandler).FullName)
             o.ConfigWatcher.CheckRequest(Nothing, EventArgs.Empty)
-            Assert.Same(groups(1).ag(2), Shown(form))
+            Assert.Same(groups(1).Items(2), Shown(form))
         End Using
     End Sub
 

@@ -9,25 +9,25 @@ Namespace Navigation
 Public Class NavGroup
     Inherits RibbonPage
 
-    Public ReadOnly ag As NavItem()
-    Public ReadOnly ai As New List(Of BarButtonItem)
+    Public ReadOnly Items As NavItem()
+    Public ReadOnly Buttons As New List(Of BarButtonItem)
     Private Event Selected As EventHandler(Of PageEventArgs)
 
     Public Sub New(ByVal title As String, ByVal description As String, ByVal items As NavItem())
         Text = title
-        ag = items
+        Me.Items = items
         Dim buttons As New RibbonPageGroup() With {.Text = description}
         For Each item As NavItem In items
             item.Group = Me
             Dim button As New BarButtonItem() With {.Caption = item.Title, .Description = item.Description, .Tag = item}
             AddHandler button.ItemClick, AddressOf OnButtonClick
-            ai.Add(button)
+            Me.Buttons.Add(button)
             buttons.ItemLinks.Add(button)
         Next
         Groups.Add(buttons)
     End Sub
 
-    Public Sub b3(ByVal handler As EventHandler(Of PageEventArgs))
+    Public Sub AddSelectedHandler(ByVal handler As EventHandler(Of PageEventArgs))
         AddHandler Selected, handler
     End Sub
 
@@ -44,10 +44,10 @@ Public Class PageEventArgs : Inherits EventArgs
     ''' <summary>
     ''' The item chosen.
     ''' </summary>
-    Public ReadOnly am As NavItem
+    Public ReadOnly Item As NavItem
 
     Public Sub New(ByVal item As NavItem)
-        am = item
+        Me.Item = item
     End Sub
 End Class
 End Namespace

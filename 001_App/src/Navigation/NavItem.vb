@@ -28,11 +28,11 @@ Public Class NavItem
         AutoScroll = True
     End Sub
 
-    Public Function AF() As NavHandler()
+    Public Function GetHandlers() As NavHandler()
         Return handlers
     End Function
 
-    Public Sub Aj()
+    Public Sub LayoutHandlers()
         If laidOut Then Return
         laidOut = True
         Dim top As Integer = 0

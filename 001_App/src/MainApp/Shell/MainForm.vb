@@ -23,14 +23,14 @@ Partial Public Class MainForm
         Me.m_pageList = NavigationBuilder.BuildGroups()
         For Each nav As NavGroup In Me.m_pageList
             Me.m_Ribbon.Pages.Add(nav)
-            Me.m_Ribbon.Items.AddRange(nav.ai.ToArray())
+            Me.m_Ribbon.Items.AddRange(nav.Buttons.ToArray())
         Next
         ' Needs at least one page group whose first entry exists; an empty list throws here. This
         ' runs before the handlers below are attached, so the first display is shown directly and
         ' not through OnRunChanged.
-        Me.HandleSelectedRunChanged(Me.m_pageList(0).ag(0))
+        Me.HandleSelectedRunChanged(Me.m_pageList(0).Items(0))
         For Each nav As NavGroup In Me.m_pageList
-            nav.b3(New System.EventHandler(Of PageEventArgs)(AddressOf OnRunChanged))
+            nav.AddSelectedHandler(New System.EventHandler(Of PageEventArgs)(AddressOf OnRunChanged))
         Next
         Me.m_panel1.BackColor = u.AppConstants.PanelBackColor
         AddHandler Me.Shown, New System.EventHandler(AddressOf OnShown)
@@ -66,12 +66,12 @@ Partial Public Class MainForm
     Private Sub OnMessageClicked(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim messageType As Type = CType(sender, Type)
         For Each nav As NavGroup In m_pageList
-            For Each lr As NavItem In nav.ag
-                If lr.AF()(0).GetType() Is messageType Then
+            For Each lr As NavItem In nav.Items
+                If lr.GetHandlers()(0).GetType() Is messageType Then
                     Me.HandleSelectedRunChanged(lr)
                     ' Lets the newly placed display paint before its run starts.
                     System.Windows.Forms.Application.DoEvents()
-                    Dim c As F.IRunnable = TryCast(lr.AF()(0), F.IRunnable)
+                    Dim c As F.IRunnable = TryCast(lr.GetHandlers()(0), F.IRunnable)
                     If c IsNot Nothing Then
                         ' A disabled entry is still shown, but its run is not started.
                         If lr.Enabled Then c.StartRun()
@@ -197,7 +197,7 @@ Partial Public Class MainForm
         o.BackgroundTasks.[Stop]()
     End Sub
     Private Sub OnRunChanged(ByVal sender As Object, ByVal selection As PageEventArgs)
-        Me.HandleSelectedRunChanged(selection.am)
+        Me.HandleSelectedRunChanged(selection.Item)
     End Sub
     Private Sub HandleSelectedRunChanged(ByVal display As NavItem)
         'if this is the same display as before, then dont reset it
@@ -225,10 +225,10 @@ Partial Public Class MainForm
         display.Location = New System.Drawing.Point(0, 0)
         display.Dock = System.Windows.Forms.DockStyle.Fill
         Me.m_panel1.Controls.Add(display)
-        ' Recorded before Aj and Initialize run, so a nested call for the same display returns at
-        ' the guard.
+        ' Recorded before LayoutHandlers and Initialize run, so a nested call for the same display
+        ' returns at the guard.
         Me.m_selectedDisplay = display
-        display.Aj()
+        display.LayoutHandlers()
         display.Initialize()
     End Sub
     ''' <summary>
