@@ -13,7 +13,7 @@ namespace App.Strings
         public static readonly string LogPath = Path.ChangeExtension(Application.ExecutablePath, ".log");
         private static StreamWriter log;
 
-        public static void dd(Exception ex)
+        public static void Report(Exception ex)
         {
             lock (typeof(ErrorReporter))
             {

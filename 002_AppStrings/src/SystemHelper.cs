@@ -32,7 +32,7 @@ namespace App.Strings
             }
             catch (Exception ex)
             {
-                ErrorReporter.dd(ex);
+                ErrorReporter.Report(ex);
             }
             return m;
         }

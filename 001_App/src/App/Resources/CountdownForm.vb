@@ -18,7 +18,7 @@ Public Class CountdownForm
         Try
             System.Diagnostics.Process.Start(Definitions.WebSiteReminderBeta)
         Catch ex As Exception
-            ErrorReporter.dd(ex)
+            ErrorReporter.Report(ex)
         End Try
     End Sub
 

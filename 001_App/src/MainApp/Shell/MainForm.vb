@@ -99,7 +99,7 @@ Partial Public Class MainForm
                 Me.m_dock3.Visibility = DevExpress.XtraBars.Docking.DockVisibility.Visible
             End If
         Catch err As System.Exception
-            ErrorReporter.dd(err)
+            ErrorReporter.Report(err)
         End Try
     End Sub
     ''' <summary>
@@ -122,7 +122,7 @@ Partial Public Class MainForm
             End If
             System.Windows.Forms.Application.DoEvents()
         Catch err As System.Exception
-            ErrorReporter.dd(err)
+            ErrorReporter.Report(err)
         End Try
     End Sub
     Private Sub OnSessionChanged(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -158,7 +158,7 @@ Partial Public Class MainForm
             End If
             o.ModalRunner.Run(Nothing, what, Watchdog)
         Catch exc As Exception
-            ErrorReporter.dd(exc)
+            ErrorReporter.Report(exc)
         End Try
         ' Runs whether or not the call above threw.
         u.AppState.ShowMessage(ResourceStrings.υ(), ResourceStrings.φ())
@@ -278,7 +278,7 @@ Partial Public Class MainForm
                 Me.Location = New System.Drawing.Point(u.ConfigStore.GetInteger(ResourceStrings.ϊ(), 50), u.ConfigStore.GetInteger(ResourceStrings.ϋ(), 50))
             End If
         Catch err As System.Exception
-            ErrorReporter.dd(err)
+            ErrorReporter.Report(err)
         End Try
     End Sub
     Private Sub OnBarButtonItemHelpAbout(ByVal obj As Object, ByVal args As DevExpress.XtraBars.ItemClickEventArgs)
@@ -359,7 +359,7 @@ Partial Public Class MainForm
             ' The formatted string is started as given. A failure is reported and not thrown.
             System.Diagnostics.Process.Start(strUserGuideCmdLine)
         Catch exc As System.Exception
-            ErrorReporter.dd(exc)
+            ErrorReporter.Report(exc)
         End Try
     End Sub
     Private Sub m_barButtonItemHelpUserGuide_ItemClick(ByVal obj As System.Object, ByVal args As DevExpress.XtraBars.ItemClickEventArgs)
@@ -368,7 +368,7 @@ Partial Public Class MainForm
             Dim strUserGuideCmdLine As String = [String].Format(ResourceStrings.π(), strExePath)
             System.Diagnostics.Process.Start(strUserGuideCmdLine)
         Catch exc As System.Exception
-            ErrorReporter.dd(exc)
+            ErrorReporter.Report(exc)
         End Try
     End Sub
     Private Shared Sub WatchForKnownExitError()

@@ -86,7 +86,7 @@ Friend Class ModalRunner
                                          Try
                                              invoker()
                                          Catch ex As Exception
-                                             ErrorReporter.dd(ex)
+                                             ErrorReporter.Report(ex)
                                          End Try
                                          window.Close()
                                      End Sub
