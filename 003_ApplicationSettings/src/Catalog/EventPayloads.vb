@@ -1,4 +1,4 @@
-Namespace __n9400f1b21cb527d7fa3d3eab
+Namespace Sessions
 ''' <summary>
 ''' The session handle carried by SessionEventArgs and ItemEventArgs; nothing reads its content.
 ''' </summary>
@@ -6,7 +6,7 @@ Public Class SessionHandle
 End Class
 End Namespace
 
-Namespace __n4ec9599fc203d176a301536c
+Namespace Items
 ''' <summary>
 ''' The item carried by ItemEventArgs and ReportEventArgs; nothing reads its content.
 ''' </summary>

@@ -1,5 +1,5 @@
 Namespace ReportEvents
 Partial Public Class ReportEventArgs
-    Public ReadOnly Property Record As __n4ec9599fc203d176a301536c.ItemRecord
+    Public ReadOnly Property Record As Items.ItemRecord
 End Class
 End Namespace

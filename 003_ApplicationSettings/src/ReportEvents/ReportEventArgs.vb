@@ -6,7 +6,7 @@ Partial Public Class ReportEventArgs : Inherits EventArgs
     ''' <summary>
     ''' Severity and Report are public fields; the item is stored in _record.
     ''' </summary>
-    Public Sub New(ByVal level As Integer, ByVal item As __n4ec9599fc203d176a301536c.ItemRecord, ByVal text As String)
+    Public Sub New(ByVal level As Integer, ByVal item As Items.ItemRecord, ByVal text As String)
         Severity = level
         _record = item
         Report = text
