@@ -66,7 +66,7 @@ Public Class MainFormTests
         IO.File.WriteAllLines(notesPath, {"one", "two"})
         Using form As MainApp.Shell.MainForm = NewMainForm()
             Dim pane As DockPanel = Part(Of DockPanel)(form, "m_dock3")
-            Assert.Equal(2, Part(Of o.DataPanel)(form, "m_consoleForm").NoteCount())
+            Assert.Equal(2, Part(Of o.DataPanel)(form, "m_notesPanel").NoteCount())
             Assert.Equal(ResourceStrings.Ј(), pane.Text)
             Dim asked As List(Of Type) = Answer(DialogResult.No)
             Click(Part(Of DevExpress.XtraBars.Ribbon.RibbonControl)(form, "m_Ribbon"), ResourceStrings.eu())
@@ -97,7 +97,7 @@ Public Class MainFormTests
         Assert.Equal({"kept"}, IO.File.ReadAllLines(notesPath))
         Using form As MainApp.Shell.MainForm = NewMainForm()
             Assert.Equal(New Rectangle(70, 80, 700, 500), form.Bounds)
-            Assert.Equal(1, Part(Of o.DataPanel)(form, "m_consoleForm").NoteCount())
+            Assert.Equal(1, Part(Of o.DataPanel)(form, "m_notesPanel").NoteCount())
         End Using
         u.ConfigStore.SetValue(ResourceStrings.χ(), CInt(FormWindowState.Maximized).ToString())
         Using form As MainApp.Shell.MainForm = NewMainForm()

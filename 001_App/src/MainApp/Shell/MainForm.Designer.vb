@@ -47,7 +47,7 @@ Partial Class MainForm
         m_autoHideContainer2 = New DevExpress.XtraBars.Docking.AutoHideContainer()
         m_dock3 = New DevExpress.XtraBars.Docking.DockPanel()
         m_controlContainer2 = New DevExpress.XtraBars.Docking.ControlContainer()
-        m_consoleForm = New o.DataPanel()
+        m_notesPanel = New o.DataPanel()
         m_BarAndDockingController_LogWindow = New DevExpress.XtraBars.BarAndDockingController(components)
         m_barButtonItem23 = New DevExpress.XtraBars.BarButtonItem()
         m_popupMenuList = New DevExpress.XtraBars.PopupMenu(components)
@@ -158,7 +158,7 @@ Partial Class MainForm
         Me.m_barButtonItem25.Glyph = CType(resources.GetObject(ResourceStrings.ex()), System.Drawing.Image)
         Me.m_barButtonItem25.Id = 17
         Me.m_barButtonItem25.Name = ResourceStrings.Έ()
-        AddHandler Me.m_barButtonItem25.ItemClick, New DevExpress.XtraBars.ItemClickEventHandler(AddressOf Me.OnLaunchWishForm)
+        AddHandler Me.m_barButtonItem25.ItemClick, New DevExpress.XtraBars.ItemClickEventHandler(AddressOf Me.OnBarButtonItemLauncher)
         '
         'm_barButtonItem26
         '
@@ -296,7 +296,7 @@ Partial Class MainForm
         'm_timer1
         '
         Me.m_timer1.Interval = 500
-        AddHandler Me.m_timer1.Tick, New System.EventHandler(AddressOf Me.M_timer1_Tick)
+        AddHandler Me.m_timer1.Tick, New System.EventHandler(AddressOf Me.m_timer1_Tick)
         '
         'm_tlp
         '
@@ -353,29 +353,29 @@ Partial Class MainForm
         Me.m_dock3.Size = New System.Drawing.Size(930, 132)
         Me.m_dock3.Text = ResourceStrings.ε()
         Me.m_dock3.Visibility = DevExpress.XtraBars.Docking.DockVisibility.AutoHide
-        AddHandler Me.m_dock3.DoubleClick, New System.EventHandler(AddressOf Me.OnNotesAreaCLicked)
+        AddHandler Me.m_dock3.DoubleClick, New System.EventHandler(AddressOf Me.OnNotesAreaClicked)
         AddHandler Me.m_dock3.MouseMove, New System.Windows.Forms.MouseEventHandler(AddressOf Me.OnMouseMove)
-        AddHandler Me.m_dock3.Click, New System.EventHandler(AddressOf Me.OnNotesAreaCLicked)
+        AddHandler Me.m_dock3.Click, New System.EventHandler(AddressOf Me.OnNotesAreaClicked)
         '
         'm_controlContainer2
         '
-        Me.m_controlContainer2.Controls.Add(Me.m_consoleForm)
+        Me.m_controlContainer2.Controls.Add(Me.m_notesPanel)
         Me.m_controlContainer2.Location = New System.Drawing.Point(3, 25)
         Me.m_controlContainer2.Name = ResourceStrings.ζ()
         Me.m_controlContainer2.Size = New System.Drawing.Size(924, 104)
         Me.m_controlContainer2.TabIndex = 0
         '
-        'm_consoleForm
+        'm_notesPanel
         '
-        Me.m_consoleForm.AutoScroll = True
-        Me.m_consoleForm.BackColor = System.Drawing.Color.WhiteSmoke
-        Me.m_consoleForm.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.m_consoleForm.Location = New System.Drawing.Point(0, 0)
-        Me.m_consoleForm.Name = ResourceStrings.η()
-        Me.m_consoleForm.Size = New System.Drawing.Size(924, 104)
-        Me.m_consoleForm.TabIndex = 0
-        AddHandler Me.m_consoleForm.Click, New System.EventHandler(AddressOf Me.OnUIControlClicked)
-        AddHandler Me.m_consoleForm.MouseMove, New System.Windows.Forms.MouseEventHandler(AddressOf Me.OnMouseMove)
+        Me.m_notesPanel.AutoScroll = True
+        Me.m_notesPanel.BackColor = System.Drawing.Color.WhiteSmoke
+        Me.m_notesPanel.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.m_notesPanel.Location = New System.Drawing.Point(0, 0)
+        Me.m_notesPanel.Name = ResourceStrings.η()
+        Me.m_notesPanel.Size = New System.Drawing.Size(924, 104)
+        Me.m_notesPanel.TabIndex = 0
+        AddHandler Me.m_notesPanel.Click, New System.EventHandler(AddressOf Me.OnNotesPanelClicked)
+        AddHandler Me.m_notesPanel.MouseMove, New System.Windows.Forms.MouseEventHandler(AddressOf Me.OnMouseMove)
         '
         'm_BarAndDockingController_LogWindow
         '
@@ -417,7 +417,7 @@ Partial Class MainForm
         Me.StartPosition = System.Windows.Forms.FormStartPosition.Manual
         Me.StatusBar = Me.m_StatusBar
         Me.Text = ResourceStrings.ο()
-        AddHandler Me.HelpButtonClicked, New System.ComponentModel.CancelEventHandler(AddressOf Me.m_btnHelp_SplitOpened)
+        AddHandler Me.HelpButtonClicked, New System.ComponentModel.CancelEventHandler(AddressOf Me.OnHelpButtonClicked)
         AddHandler Me.FormClosing, New System.Windows.Forms.FormClosingEventHandler(AddressOf Me.OnFormClosing)
         AddHandler Me.Load, New System.EventHandler(AddressOf Me.OnLoad)
         DirectCast(Me.m_applicationMenu, System.ComponentModel.ISupportInitialize).EndInit()
@@ -468,7 +468,7 @@ Partial Class MainForm
     Private m_autoHideContainer2 As DevExpress.XtraBars.Docking.AutoHideContainer
     Private m_dock3 As DevExpress.XtraBars.Docking.DockPanel
     Private m_controlContainer2 As DevExpress.XtraBars.Docking.ControlContainer
-    Private m_consoleForm As o.DataPanel
+    Private m_notesPanel As o.DataPanel
     Private m_BarAndDockingController_LogWindow As DevExpress.XtraBars.BarAndDockingController
     Private m_popupMenuList As DevExpress.XtraBars.PopupMenu
     Private m_barLinkContainerItem3 As DevExpress.XtraBars.BarSubItem

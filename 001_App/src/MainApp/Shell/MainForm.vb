@@ -5,9 +5,9 @@ Partial Public Class MainForm
     Public Sub New()
         InitializeComponent()
         Me.m_BarAndDockingController.LookAndFeel.SkinName = ResourceStrings.Ό()
-        Me.m_consoleForm.AddNotesShownHandler(New System.EventHandler(AddressOf m_consoleForm_MessageAdded))
-        Me.m_consoleForm.LoadNotes(u.AppConstants.NotesFilePath())
-        o.PanelRegistry.Register(Me.m_consoleForm)
+        Me.m_notesPanel.AddNotesShownHandler(New System.EventHandler(AddressOf m_notesPanel_NotesShown))
+        Me.m_notesPanel.LoadNotes(u.AppConstants.NotesFilePath())
+        o.PanelRegistry.Register(Me.m_notesPanel)
         Me.m_dock3.HideImmediately()
         Dim titleFormat As String = ResourceStrings.Љ()
         Dim titleArgs As Object() = New Object(3) {}
@@ -52,8 +52,8 @@ Partial Public Class MainForm
     ''' <summary>
     ''' The caption shows one of two texts, depending on whether the panel's count is above zero.
     ''' </summary>
-    Private Sub m_consoleForm_MessageAdded(ByVal s As Object, ByVal e As System.EventArgs)
-        If m_consoleForm.NoteCount() > 0 Then
+    Private Sub m_notesPanel_NotesShown(ByVal s As Object, ByVal e As System.EventArgs)
+        If m_notesPanel.NoteCount() > 0 Then
             Me.m_dock3.Text = ResourceStrings.Ј()
         Else
             Me.m_dock3.Text = ResourceStrings.ε()
@@ -66,15 +66,15 @@ Partial Public Class MainForm
     Private Sub OnMessageClicked(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim messageType As Type = CType(sender, Type)
         For Each nav As NavGroup In m_pageList
-            For Each lr As NavItem In nav.Items
-                If lr.GetHandlers()(0).GetType() Is messageType Then
-                    Me.HandleSelectedRunChanged(lr)
+            For Each item As NavItem In nav.Items
+                If item.GetHandlers()(0).GetType() Is messageType Then
+                    Me.HandleSelectedRunChanged(item)
                     ' Lets the newly placed display paint before its run starts.
                     System.Windows.Forms.Application.DoEvents()
-                    Dim c As F.IRunnable = TryCast(lr.GetHandlers()(0), F.IRunnable)
-                    If c IsNot Nothing Then
+                    Dim runnable As F.IRunnable = TryCast(item.GetHandlers()(0), F.IRunnable)
+                    If runnable IsNot Nothing Then
                         ' A disabled entry is still shown, but its run is not started.
-                        If lr.Enabled Then c.StartRun()
+                        If item.Enabled Then runnable.StartRun()
                     End If
                     Me.m_Ribbon.SelectedPage = nav
                     Return
@@ -143,20 +143,20 @@ Partial Public Class MainForm
         Me.m_canExit = u.ConfigStore.GetBoolean(ResourceStrings.Є())
         u.ConfigStore.SetValue(ResourceStrings.Є(), ResourceStrings.Ѕ())
     End Sub
-    Private Shared Sub WatchForKnownExitErrorThread()
+    Private Shared Sub StartLauncherThread()
         ' A new Thread is a foreground thread by default, so the process keeps running until this
         ' procedure returns.
-        Dim thread As New System.Threading.Thread(AddressOf WatchForKnownExitErrorThreadProc)
+        Dim thread As New System.Threading.Thread(AddressOf LauncherThreadProc)
         thread.Start()
     End Sub
-    Private Shared Sub WatchForKnownExitErrorThreadProc()
+    Private Shared Sub LauncherThreadProc()
         Try
             Dim what As String = ResourceStrings.Ѓ()
             ' The delegate is created once and kept in a shared field for all later calls.
-            If Watchdog Is Nothing Then
-                Watchdog = AddressOf WatchForKnownExitError
+            If m_runLauncherAfterEvents Is Nothing Then
+                m_runLauncherAfterEvents = AddressOf RunLauncherAfterEvents
             End If
-            o.ModalRunner.Run(Nothing, what, Watchdog)
+            o.ModalRunner.Run(Nothing, what, m_runLauncherAfterEvents)
         Catch exc As Exception
             ErrorReporter.Report(exc)
         End Try
@@ -190,7 +190,7 @@ Partial Public Class MainForm
         Microsoft.Win32.Registry.CurrentConfig.Close()
         ' Writes the same target as Save, so closing saves the panel without an explicit Save
         ' call.
-        Me.m_consoleForm.SaveNotes(u.AppConstants.NotesFilePath())
+        Me.m_notesPanel.SaveNotes(u.AppConstants.NotesFilePath())
 
         o.LogCloser.Close()
 
@@ -286,15 +286,15 @@ Partial Public Class MainForm
         form.ShowDialog()
         form.Dispose()
     End Sub
-    Private Sub OnLaunchWishForm(ByVal s As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
+    Private Sub OnBarButtonItemLauncher(ByVal s As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
         Dim what As DialogResult = u.AppState.AskYesNo(ResourceStrings.σ())
         If what = DialogResult.Yes Then
             Dim info As String = ResourceStrings.τ()
             ' The delegate is created once and reused in a shared field.
-            If m_setDisplayWatchdog Is Nothing Then
-                m_setDisplayWatchdog = AddressOf LaunchWishFormThread
+            If m_runLauncher Is Nothing Then
+                m_runLauncher = AddressOf RunLauncher
             End If
-            o.ModalRunner.Run(Nothing, info, m_setDisplayWatchdog)
+            o.ModalRunner.Run(Nothing, info, m_runLauncher)
             u.AppState.ShowMessage(ResourceStrings.υ(), ResourceStrings.φ())
         End If
     End Sub
@@ -322,14 +322,14 @@ Partial Public Class MainForm
     Private Sub m_changeLookAndFeel_ItemClick(ByVal obj As System.Object, ByVal args As DevExpress.XtraBars.ItemClickEventArgs)
         o.OptionsDialog.ShowModal()
     End Sub
-    Private Sub M_timer1_Tick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub m_timer1_Tick(ByVal sender As Object, ByVal e As System.EventArgs)
         Me.OnTimeChanged()
     End Sub
     Public Sub HandleStatusItemClick(ByVal obj As System.Object, ByVal args As DevExpress.XtraBars.ItemClickEventArgs)
         Me.OnTimerTick()
     End Sub
     ''' <summary>
-    ''' Clicks on the status item, the notes pane and the console all end the swapping through this
+    ''' Clicks on the status item, the notes pane and its list all end the swapping through this
     ''' method.
     ''' </summary>
     Private Sub OnTimerTick()
@@ -341,18 +341,18 @@ Partial Public Class MainForm
 
     End Sub
     Public Sub Save() Implements F.ISaveable.Save
-        Me.m_consoleForm.SaveNotes(u.AppConstants.NotesFilePath())
+        Me.m_notesPanel.SaveNotes(u.AppConstants.NotesFilePath())
     End Sub
-    Private Sub OnNotesAreaCLicked(ByVal obj As System.Object, ByVal args As System.EventArgs)
+    Private Sub OnNotesAreaClicked(ByVal obj As System.Object, ByVal args As System.EventArgs)
         Me.OnTimerTick()
     End Sub
-    Private Sub OnUIControlClicked(ByVal obj As System.Object, ByVal args As System.EventArgs)
+    Private Sub OnNotesPanelClicked(ByVal obj As System.Object, ByVal args As System.EventArgs)
         Me.OnTimerTick()
     End Sub
     Private Sub OnMouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
 
     End Sub
-    Private Sub m_btnHelp_SplitOpened(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub OnHelpButtonClicked(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
         Try
             Dim strExePath As String = System.IO.Path.GetDirectoryName(System.Windows.Forms.Application.ExecutablePath)
             Dim strUserGuideCmdLine As String = [String].Format(ResourceStrings.π(), strExePath)
@@ -371,17 +371,17 @@ Partial Public Class MainForm
             ErrorReporter.Report(exc)
         End Try
     End Sub
-    Private Shared Sub WatchForKnownExitError()
+    Private Shared Sub RunLauncherAfterEvents()
         ' Pending messages are handled before the launcher starts.
         System.Windows.Forms.Application.DoEvents()
         Call New k.Launcher(String.Format(ResourceStrings.dx(), ResourceStrings.dy(), u.AppConstants.StartupPath, u.AppConstants.ProductVersion)).Launch()
     End Sub
-    Private Shared Sub LaunchWishFormThread()
+    Private Shared Sub RunLauncher()
         Call New k.Launcher(String.Format(ResourceStrings.dx(), ResourceStrings.dy(), u.AppConstants.StartupPath, u.AppConstants.ProductVersion)).Launch()
     End Sub
 
-    Private Shared Watchdog As System.Windows.Forms.MethodInvoker = Nothing
-    Private Shared m_setDisplayWatchdog As System.Windows.Forms.MethodInvoker = Nothing
+    Private Shared m_runLauncherAfterEvents As System.Windows.Forms.MethodInvoker = Nothing
+    Private Shared m_runLauncher As System.Windows.Forms.MethodInvoker = Nothing
     Private m_canExit As Boolean
     Private m_startBarButtonItem As Boolean = True
     Private m_selectedDisplay As NavItem
