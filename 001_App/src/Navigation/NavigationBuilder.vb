@@ -28,7 +28,7 @@ Namespace Navigation
 
             ' Nine items, each with a single page object. Five of them pass the extra True
             ' argument and four do not.
-            Dim Section1 As New NavGroup(EncodedStringTable.ReadText01(), EncodedStringTable.ReadText02(), New NavItem() {
+            Dim group1 As New NavGroup(EncodedStringTable.ReadText01(), EncodedStringTable.ReadText02(), New NavItem() {
                 New NavItem(EncodedStringTable.ReadText03(), EncodedStringTable.ReadText04(), New NavHandler() {New Group1Item1Page1()}),
                 New NavItem(EncodedStringTable.ReadText05(), EncodedStringTable.ReadText06(), New NavHandler() {New Group1Item2Page1()}),
                 New NavItem(EncodedStringTable.ReadText07(), EncodedStringTable.ReadText08(), True, New NavHandler() {New Group1Item3Page1()}),
@@ -40,7 +40,7 @@ Namespace Navigation
                 New NavItem(EncodedStringTable.ReadText18(), EncodedStringTable.ReadText19(), True, New NavHandler() {New Group1Item9Page1()})
             })
 
-            ' Section1 is fully built at this point, including its nine items and their pages.
+            ' group1 is fully built at this point, including its nine items and their pages.
             SplashScreen.SplashForm.SetProgressValue(45)
 
             ' Follows the 45 report with no work between them, so the value jumps from 45 to 50
@@ -50,7 +50,7 @@ Namespace Navigation
             ' The handler arrays here mix NavEntry objects with page classes such as
             ' Group2Item1Page5, so both kinds are accepted in one list. Each handler goes to its
             ' item in the order it is written.
-            Dim Module01 As New NavGroup(EncodedStringTable.ReadText20(), EncodedStringTable.ReadText21(), New NavItem() {
+            Dim group2 As New NavGroup(EncodedStringTable.ReadText20(), EncodedStringTable.ReadText21(), New NavItem() {
                 New NavItem(EncodedStringTable.ReadText22(), EncodedStringTable.ReadTextAt7466Len0(), True, New NavHandler() {
                     New NavEntry(EncodedStringTable.ReadText23(), ResourceImages.LoadIconResource(EncodedStringTable.ReadText24()), New Control() {
                         NavControlFactory.CreateControl(New Group2Item1Entry1Widget1()),
@@ -160,15 +160,15 @@ Namespace Navigation
                 New NavItem(EncodedStringTable.ReadText47(), EncodedStringTable.ReadText48(), True, New NavHandler() {New Group2Item8Page1()})
             })
 
-            ' Module01 is complete here. The entries under the ReadText40 and ReadText44 items get
+            ' group2 is complete here. The entries under the ReadText40 and ReadText44 items get
             ' their widgets from ControlCatalog sets through CreateControls, so ControlCatalog
             ' defines their contents rather than this table.
             SplashScreen.SplashForm.SetProgressValue(70)
 
-            ' ReadText07 titles an item here and the third item of Section1. ReadText61 is also
-            ' the description of the last item in NewModule04. A change to either text shows up in
+            ' ReadText07 titles an item here and the third item of group1. ReadText61 is also
+            ' the description of the last item in group4. A change to either text shows up in
             ' both groups.
-            Dim Section3 As New NavGroup(EncodedStringTable.ReadText49(), EncodedStringTable.ReadText50(), New NavItem() {
+            Dim group3 As New NavGroup(EncodedStringTable.ReadText49(), EncodedStringTable.ReadText50(), New NavItem() {
                 New NavItem(EncodedStringTable.ReadText51(), EncodedStringTable.ReadTextAt7466Len0(), New NavHandler() {New Group3Item1Page1(), New Group3Item1Page2()}),
                 New NavItem(EncodedStringTable.ReadText52(), EncodedStringTable.ReadTextAt7466Len0(), True, New NavHandler() {
                     New NavEntry(EncodedStringTable.ReadText53(), ResourceImages.LoadIconResource(EncodedStringTable.ReadText54()), New Control() {
@@ -201,14 +201,14 @@ Namespace Navigation
                 New NavItem(EncodedStringTable.ReadText60(), EncodedStringTable.ReadText61(), True, New NavHandler() {New Group3Item6Page1()})
             })
 
-            ' Section3 is fully built at this point. Its first and third items each carry two page
+            ' group3 is fully built at this point. Its first and third items each carry two page
             ' objects instead of one.
             SplashScreen.SplashForm.SetProgressValue(96)
 
             ' ReadText65 titles the first entry of three different items in this group, and
             ' ReadText74 names both the third item and its only entry. These labels are shared, so
             ' they cannot be changed for just one place.
-            Dim NewModule04 As New NavGroup(EncodedStringTable.ReadText62(), EncodedStringTable.ReadText63(), New NavItem() {
+            Dim group4 As New NavGroup(EncodedStringTable.ReadText62(), EncodedStringTable.ReadText63(), New NavItem() {
                 New NavItem(EncodedStringTable.ReadText64(), EncodedStringTable.ReadTextAt7466Len0(), New NavHandler() {
                     New NavEntry(EncodedStringTable.ReadText65(), ResourceImages.LoadIconResource(EncodedStringTable.ReadText66()), New Control() {
                         NavControlFactory.CreateControl(New Group4Item1Entry1Widget1()),
@@ -432,14 +432,14 @@ Namespace Navigation
                 New NavItem(EncodedStringTable.ReadTextAt1264Len24(), EncodedStringTable.ReadText61(), True, New NavHandler() {New Group4Item10Page1()})
             })
 
-            ' Reported only after NewModule04 exists, so 100 means all four groups have been
+            ' Reported only after group4 exists, so 100 means all four groups have been
             ' built, though the array has not yet been returned.
             SplashScreen.SplashForm.SetProgressValue(100)
 
             ' The array order fixes the group order the caller receives. Construction order and
             ' progress reporting above are separate, so moving a group here does not move its
             ' progress report.
-            Return New NavGroup() {Section1, Module01, Section3, NewModule04}
+            Return New NavGroup() {group1, group2, group3, group4}
         End Function
 
     End Module
