@@ -101,7 +101,7 @@ Partial Class CountdownForm
         Me.linkButton.Size = New System.Drawing.Size(131, 27)
         Me.linkButton.TabIndex = 1
         Me.linkButton.Text = EncodedStringTable.ReadTextAt7120Len6()
-        AddHandler Me.linkButton.Click, AddressOf Me.cmdStart_Click
+        AddHandler Me.linkButton.Click, AddressOf Me.linkButton_Click
         '
         'continueButton
         '
@@ -115,12 +115,12 @@ Partial Class CountdownForm
         Me.continueButton.Size = New System.Drawing.Size(131, 27)
         Me.continueButton.TabIndex = 2
         Me.continueButton.Text = EncodedStringTable.ReadTextAt2622Len10()
-        AddHandler Me.continueButton.Click, AddressOf Me.cmdExit_Click
+        AddHandler Me.continueButton.Click, AddressOf Me.continueButton_Click
         '
         'countdownTimer
         '
         Me.countdownTimer.Interval = 1000
-        AddHandler Me.countdownTimer.Tick, AddressOf Me.tmrActivate_Tick
+        AddHandler Me.countdownTimer.Tick, AddressOf Me.countdownTimer_Tick
         '
         'messageLabel
         '

@@ -5,14 +5,14 @@ Public Class CountdownForm
 
     Dim secondsLeft As Integer = 5
 
-    Public Sub New(ByVal strMode As String)
+    Public Sub New(ByVal message As String)
         InitializeComponent()
         continueButton.Text = EncodedStringTable.ReadTextAt3468Len14() & secondsLeft & EncodedStringTable.ReadTextAt3326Len2()
-        messageLabel.Text = strMode
+        messageLabel.Text = message
         countdownTimer.Start()
     End Sub
 
-    Private Sub cmdStart_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub linkButton_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         ' Closes first, so a failed site launch is only logged.
         Me.Close()
         Try
@@ -22,11 +22,11 @@ Public Class CountdownForm
         End Try
     End Sub
 
-    Private Sub cmdExit_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub continueButton_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         Me.Close()
     End Sub
 
-    Private Sub tmrActivate_Tick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub countdownTimer_Tick(ByVal sender As Object, ByVal e As System.EventArgs)
         ' Enabling waits for the tick after zero. Starting from 5, that is the sixth tick, about
         ' six seconds in. The timer keeps running afterwards.
         If secondsLeft = 0 Then
