@@ -7,7 +7,7 @@ using System.Drawing;
 
 namespace App.Strings
 {
-    #region Line line Label
+    #region HoverImageLabel
     /// <summary>
     /// Shows a base picture with an overlay drawn on top, and swaps to a separately composed hover
     /// picture while the mouse is over the label. Both pictures are composed whenever one of their
@@ -19,8 +19,8 @@ namespace App.Strings
         {
             this.InitializeComponent();
             
-            this.MouseEnter += L_MouseEnter;
-            this.MouseLeave += L_MouseLeave;
+            this.MouseEnter += HoverImageLabel_MouseEnter;
+            this.MouseLeave += HoverImageLabel_MouseLeave;
             // The picture is drawn at top-left and unscaled, so bitmap pixel coordinates match
             // control coordinates, which the border lines depend on.
             this.BackgroundImageLayout = ImageLayout.None;
@@ -28,30 +28,30 @@ namespace App.Strings
         /// <summary>
         /// This flag is only stored; no drawing code in this class reads it.
         /// </summary>
-        public bool GetIsActive() { return this.LineIsFocus; }
-        public void SetIsActive(bool e) { this.LineIsFocus = e; }
+        public bool GetIsActive() { return this.isActive; }
+        public void SetIsActive(bool value) { this.isActive = value; }
         /// <summary>
         /// The flag is read only when a picture is composed or the mouse enters or leaves, so
         /// changing it alone does not redraw.
         /// </summary>
-        public bool GetDrawBorder() { return this.toBoder; }
-        public void SetDrawBorder(bool e) { this.toBoder = e; }
+        public bool GetDrawBorder() { return this.drawBorder; }
+        public void SetDrawBorder(bool value) { this.drawBorder = value; }
 
 
-        public Image GetOverlayImage()          { return this._Normal; }
-        public void  SetOverlayImage(Image e)   { this._Normal = e; LineFixImage(); }
-        public Image GetBaseImage()         { return this._EnterNormal; }
-        public void  SetBaseImage(Image e)  { this._EnterNormal = e; LineFixImage(); }
+        public Image GetOverlayImage()              { return this.overlayImage; }
+        public void  SetOverlayImage(Image value)   { this.overlayImage = value; ComposeImage(); }
+        public Image GetBaseImage()                 { return this.baseImage; }
+        public void  SetBaseImage(Image value)      { this.baseImage = value; ComposeImage(); }
 
 
-        public Image GetHoverOverlayImage()            { return this._This; }
+        public Image GetHoverOverlayImage()             { return this.hoverOverlayImage; }
         /// <summary>
         /// Setting a hover image rebuilds the hover picture but leaves the shown picture unchanged
         /// until the mouse next enters.
         /// </summary>
-        public void  SetHoverOverlayImage(Image e)     { this._This = e; EnterImageFix(); }
-        public Image GetHoverImage()           { return this._Enter; }
-        public void  SetHoverImage(Image e)    { this._Enter = e; EnterImageFix(); }
+        public void  SetHoverOverlayImage(Image value)  { this.hoverOverlayImage = value; ComposeHoverImage(); }
+        public Image GetHoverImage()                    { return this.hoverImage; }
+        public void  SetHoverImage(Image value)         { this.hoverImage = value; ComposeHoverImage(); }
 
 
         #region ISupportInitialize Members
@@ -75,63 +75,63 @@ namespace App.Strings
         /// overlay nor the border is drawn onto the caller's images. The overlay is drawn at 0,0 at
         /// its own size. If both are null the background is cleared.
         /// </summary>
-        private void LineFixImage()
+        private void ComposeImage()
         {
             lock (this)
             {
-                if (this._Line != null) { this._Line.Dispose(); }
-                if (this._EnterNormal == null)
+                if (this.composedImage != null) { this.composedImage.Dispose(); }
+                if (this.baseImage == null)
                 {
-                    this._Line = this._Normal == null ? null : new Bitmap(this._Normal);
+                    this.composedImage = this.overlayImage == null ? null : new Bitmap(this.overlayImage);
                     // Composing also shows the result at once, even while the mouse is over the
                     // label.
-                    LineFixBoder();
+                    ShowComposedImage();
                     return;
                 }
 
-                this._Line = new Bitmap(this._EnterNormal);
+                this.composedImage = new Bitmap(this.baseImage);
 
-                if (this._Normal != null)
+                if (this.overlayImage != null)
                 {
-                    Graphics g = Graphics.FromImage(this._Line);
+                    Graphics g = Graphics.FromImage(this.composedImage);
                     try
                     {
-                        g.DrawImage(this._Normal, 0, 0);
+                        g.DrawImage(this.overlayImage, 0, 0);
                     }
                     finally
                     {
-                        if (g != null) { ((IDisposable)g).Dispose(); }
+                        if (g != null) { g.Dispose(); }
                     }
 
                 }
-                LineFixBoder();
+                ShowComposedImage();
             }
         }
-        private void EnterImageFix()
+        private void ComposeHoverImage()
         {
             lock (this)
             {
                 // Without a hover base, a copy of the hover overlay is shown alone, or nothing if it
                 // is null too.
-                if (this._Enter == null)
+                if (this.hoverImage == null)
                 {
-                    this._LineIsEnter = this._This == null ? null : new Bitmap(this._This);
+                    this.composedHoverImage = this.hoverOverlayImage == null ? null : new Bitmap(this.hoverOverlayImage);
                     return;
                 }
-                this._LineIsEnter = new Bitmap(this._Enter);
+                this.composedHoverImage = new Bitmap(this.hoverImage);
 
-                if (this._This != null)
+                if (this.hoverOverlayImage != null)
                 {
-                    Graphics g = Graphics.FromImage(this._LineIsEnter);
+                    Graphics g = Graphics.FromImage(this.composedHoverImage);
                     try
                     {
-                        g.DrawImage(this._This, 0, 0);
+                        g.DrawImage(this.hoverOverlayImage, 0, 0);
                     }
                     finally
                     {
                         if (g != null)
                         {
-                            ((IDisposable)g).Dispose();
+                            g.Dispose();
                         }
                     }
 
@@ -140,28 +140,28 @@ namespace App.Strings
             }
         }
 
-        private void L_MouseLeave(object sender, EventArgs e)
+        private void HoverImageLabel_MouseLeave(object sender, EventArgs e)
         {
-            this.LineFixBoder();
+            this.ShowComposedImage();
         }
 
-        private void L_MouseEnter(object sender, EventArgs e)
+        private void HoverImageLabel_MouseEnter(object sender, EventArgs e)
         {
-            this.EnteringBoder();
+            this.ShowComposedHoverImage();
         }
 
-        private void LineFixBoder()
+        private void ShowComposedImage()
         {
             lock (this)
             {
-                if (this._Line != null)
+                if (this.composedImage != null)
                 {
                     // The lines run the full control width at y = 0 and y = Height - 1, for example
                     // 0 and 19 on a label 20 pixels tall.
-                    if (this.toBoder)
+                    if (this.drawBorder)
                     {
                         Pen p = new Pen(Color.Black, 1);
-                        Graphics g = Graphics.FromImage(this._Line);
+                        Graphics g = Graphics.FromImage(this.composedImage);
                         try
                         {
                             g.DrawLine(p, 0, 0, this.Width, 0);
@@ -169,24 +169,24 @@ namespace App.Strings
                         }
                         finally
                         {
-                            if (g != null) { ((IDisposable)g).Dispose(); }
+                            if (g != null) { g.Dispose(); }
                             p.Dispose();
                         }
                     }
                 }
-                this.BackgroundImage = this._Line;
+                this.BackgroundImage = this.composedImage;
             }
         }
-        private void EnteringBoder()
+        private void ShowComposedHoverImage()
         {
             lock (this)
             {
-                if (this._LineIsEnter != null)
+                if (this.composedHoverImage != null)
                 {
-                    if (this.toBoder)
+                    if (this.drawBorder)
                     {
                         Pen p = new Pen(Color.Black, 1);
-                        Graphics g = Graphics.FromImage(this._LineIsEnter);
+                        Graphics g = Graphics.FromImage(this.composedHoverImage);
                         try
                         {
                             g.DrawLine(p, 0, 0, this.Width, 0);
@@ -194,12 +194,12 @@ namespace App.Strings
                         }
                         finally
                         {
-                            if (g != null) { ((IDisposable)g).Dispose(); }
+                            if (g != null) { g.Dispose(); }
                             p.Dispose();
                         }
                     }
                 }
-                this.BackgroundImage = this._LineIsEnter;
+                this.BackgroundImage = this.composedHoverImage;
             }
         }
 
@@ -218,17 +218,17 @@ namespace App.Strings
         }
 
 
-        private Image _Normal;
-        private Image _EnterNormal;
+        private Image overlayImage;
+        private Image baseImage;
 
-        private Image _This;
-        private Image _Enter;
+        private Image hoverOverlayImage;
+        private Image hoverImage;
 
-        private bool toBoder;
-        private bool LineIsFocus;
+        private bool drawBorder;
+        private bool isActive;
 
-        private Image _Line;
-        private Image _LineIsEnter;
+        private Image composedImage;
+        private Image composedHoverImage;
 
         private IContainer components;
     }
