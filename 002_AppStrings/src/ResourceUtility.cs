@@ -7,30 +7,30 @@ namespace App.Strings
 {
     public static class ResourceImages
     {
-        public static Icon LoadIconResource(string p)
+        public static Icon LoadIconResource(string name)
         {
             try
             {
                 // The short name is prefixed to form the full manifest resource name. A missing
                 // resource gives a null stream, and the failure is rethrown with that full name.
-                p = StringTable.ReadSlice1626() + p;
-                return new Icon(Assembly.GetAssembly(typeof(ResourceImages)).GetManifestResourceStream(p));
+                name = StringTable.ReadSlice1626() + name;
+                return new Icon(Assembly.GetAssembly(typeof(ResourceImages)).GetManifestResourceStream(name));
             }
             catch (Exception ex)
             {
-                throw new Exception(StringTable.ReadSlice1160() + p + StringTable.ReadSlice982(), ex);
+                throw new Exception(StringTable.ReadSlice1160() + name + StringTable.ReadSlice982(), ex);
             }
         }
-        public static Image LoadBitmapResource(string p)
+        public static Image LoadBitmapResource(string name)
         {
             try
             {
-                p = StringTable.ReadSlice706() + p;
-                return new Bitmap(Assembly.GetAssembly(typeof(ResourceImages)).GetManifestResourceStream(p));
+                name = StringTable.ReadSlice706() + name;
+                return new Bitmap(Assembly.GetAssembly(typeof(ResourceImages)).GetManifestResourceStream(name));
             }
             catch (Exception ex)
             {
-                throw new Exception(StringTable.ReadSlice208() + p + StringTable.ReadSlice982(), ex);
+                throw new Exception(StringTable.ReadSlice208() + name + StringTable.ReadSlice982(), ex);
             }
         }
 
@@ -99,16 +99,16 @@ namespace App.Strings
         /// No exception is thrown for a missing resource; this returns null. A returned stream is
         /// owned by the caller, who must dispose it.
         /// </summary>
-        public static Stream LoadResourceStream(string p)
+        public static Stream LoadResourceStream(string name)
         {
             try
             {
-                p = string.Format(StringTable.ReadSlice52(), p);
-                return Assembly.GetAssembly(typeof(ResourceStreams)).GetManifestResourceStream(p);
+                name = string.Format(StringTable.ReadSlice52(), name);
+                return Assembly.GetAssembly(typeof(ResourceStreams)).GetManifestResourceStream(name);
             }
             catch (Exception ex)
             {
-                throw new Exception(string.Format(StringTable.ReadSlice1838(), p), ex);
+                throw new Exception(string.Format(StringTable.ReadSlice1838(), name), ex);
             }
         }
     }

@@ -43,7 +43,7 @@ namespace App.Strings
             // One 1 by 1 bitmap surface is reused for every call. The width is truncated, for
             // example 57.8 becomes 57.
             if (measureGraphics == null) { measureGraphics = Graphics.FromImage(new Bitmap(1, 1)); }
-            //得到了String in the context of the Graphics的长度（以像素为单位）
+            // The width of the string in pixels, as the Graphics measures it.
             return (int)measureGraphics.MeasureString(str, font).Width;
         }
 
