@@ -56,15 +56,15 @@ Public Class FileOperation
 
         'Param 3 - Input Files
 
-        Dim istring = BuildList(SourcePaths)
+        Dim sourceList = BuildList(SourcePaths)
 
         ' TargetPaths may be Nothing, as for Delete, and BuildList accepts that.
-        Dim ostring = BuildList(TargetPaths)
+        Dim targetList = BuildList(TargetPaths)
 
         ' Copied to unmanaged memory because the lists contain embedded nulls, which a marshalled
         ' String field would cut at the first one.
-        fileop.SourcePaths = Runtime.InteropServices.Marshal.StringToHGlobalUni(istring)
-        fileop.TargetPaths = Runtime.InteropServices.Marshal.StringToHGlobalUni(ostring)
+        fileop.SourcePaths = Runtime.InteropServices.Marshal.StringToHGlobalUni(sourceList)
+        fileop.TargetPaths = Runtime.InteropServices.Marshal.StringToHGlobalUni(targetList)
 
         'Param 4 - File Options
 
@@ -81,13 +81,13 @@ Public Class FileOperation
 
 
         'Call the shell function; a 32-bit process takes the byte-packed layout.
-        Dim Res As Integer
+        Dim result As Integer
         If IntPtr.Size = 4 Then
             Dim packed As New ShellInterop.ShellNativeMethods.FileOperationInfo32 With {.Owner = fileop.Owner, .Operation = fileop.Operation, .SourcePaths = fileop.SourcePaths, .TargetPaths = fileop.TargetPaths, .Flags = fileop.Flags, .ProgressTitle = fileop.ProgressTitle}
-            Res = ShellInterop.ShellNativeMethods.FileOperation(packed)
+            result = ShellInterop.ShellNativeMethods.FileOperation(packed)
             fileop.Aborted = packed.Aborted
         Else
-            Res = ShellInterop.ShellNativeMethods.FileOperation(fileop)
+            result = ShellInterop.ShellNativeMethods.FileOperation(fileop)
         End If
         Runtime.InteropServices.Marshal.FreeHGlobal(fileop.SourcePaths)
         Runtime.InteropServices.Marshal.FreeHGlobal(fileop.TargetPaths)
@@ -95,7 +95,7 @@ Public Class FileOperation
         ' Sent after every call, whatever its result, so shell views pick up the changes.
         ShellInterop.ShellNativeMethods.ChangeNotify(&H7FFFFFFFUI, 3UI, IntPtr.Zero, IntPtr.Zero)
 
-        If Res = 0 Then
+        If result = 0 Then
             If fileop.Aborted <> 0 Then
                 Return False
             End If
@@ -110,26 +110,26 @@ Public Class FileOperation
     ''' Joins paths into a double-null-terminated list: {"a", "b"} gives "a" &amp; Nul &amp; "b"
     ''' &amp; Nul &amp; Nul.
     ''' </summary>
-    Private Function BuildList(z As String()) As String
+    Private Function BuildList(paths As String()) As String
 
         'Start with a zero-length string
-        Dim istring = App.Text.StringTable.zn()
+        Dim list = App.Text.StringTable.zn()
 
-        If z Is Nothing Then
+        If paths Is Nothing Then
             Return App.Text.StringTable.zn()
         End If
 
         'Loop thru the array of files
-        For i As Integer = 0 To z.Length - 1
+        For i As Integer = 0 To paths.Length - 1
 
             'For each file, add the string plus a null-char to act as a terminator
-            istring &= z(i) & ControlChars.NullChar
+            list &= paths(i) & ControlChars.NullChar
 
         Next
         ' Add terminator
-        istring &= ControlChars.NullChar
+        list &= ControlChars.NullChar
 
-        Return istring
+        Return list
 
     End Function
 

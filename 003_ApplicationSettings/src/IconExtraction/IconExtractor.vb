@@ -8,7 +8,7 @@ Namespace IconExtraction
 ''' </summary>
 Public Module IconExtractor
 
-    Declare Ansi Function DestroyIcon Lib "user32.dll" (ByVal w As Integer) As Integer
+    Declare Ansi Function DestroyIcon Lib "user32.dll" (ByVal hIcon As Integer) As Integer
     Private Declare Ansi Function ExtractIconAPI Lib "shell32.dll" Alias "ExtractIconA" (ByVal hInst As IntPtr, ByVal lpszExeFileName As String, ByVal nIconIndex As Integer) As IntPtr
     Private Declare Ansi Function ExtractIconEx Lib "shell32.dll" Alias "ExtractIconExA" (ByVal lpszFile As String, ByVal nIconIndex As Integer, ByRef phiconLarge As Integer, ByRef phiconSmall As Integer, ByVal nIcons As Integer) As Integer
     Declare Unicode Function SHGetPathFromIDList Lib "shell32.dll" Alias "#62" (ByVal pidl As IntPtr, ByVal lpszPath As System.Text.StringBuilder, ByVal cchMax As Integer, ByRef ShellError As Integer) As Integer

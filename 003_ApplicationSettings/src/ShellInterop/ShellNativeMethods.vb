@@ -7,11 +7,11 @@ Namespace ShellInterop
 ''' names may differ from it.
 ''' </summary>
 Public Class ShellNativeMethods
-    Public Shared Function ToLowWord(ByVal j As Integer) As Short
+    Public Shared Function ToLowWord(ByVal value As Integer) As Short
         ' Keeps only the low 16 bits, then sign-extends them. &H1FFFF becomes &HFFFF, which is
         ' above &H7FFF, so the result is 65535 - 65536 = -1; &H12345 gives 9029.
-        j = j And &HFFFF
-        Return CShort(If(j > &H7FFF, j - &H10000, j))
+        value = value And &HFFFF
+        Return CShort(If(value > &H7FFF, value - &H10000, value))
     End Function
 
     ''' <summary>
