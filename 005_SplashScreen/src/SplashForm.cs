@@ -140,9 +140,9 @@ namespace SplashScreen
         {
             progressMaximum = 24;
             InitializeComponent();
-            logoPicture.EditValue = ResourceImages.LoadBitmapResource(("ResourceLoad.jpg"));
-            Text = string.Format("ResourceLoad");
-            messageLabel.Text = string.Format("대용량 데이터 전체를 내려받고 있으니 잠시만 기다려주세요.");
+            logoPicture.EditValue = ResourceImages.LoadBitmapResource("ResourceLoad.jpg");
+            Text = "ResourceLoad";
+            messageLabel.Text = "대용량 데이터 전체를 내려받고 있으니 잠시만 기다려주세요.";
             pictureEdit8.Visible = false;
             pictureEdit10.Visible = false;
       		Control.CheckForIllegalCrossThreadCalls = false;
@@ -164,9 +164,9 @@ namespace SplashScreen
         public static void StartSplashThread()
         {
             splashInstance = new SplashForm();
-            System.Threading.Thread value = new Thread(OnOpenProc);
-            value.IsBackground = true;
-            value.Start();
+            Thread thread = new Thread(OnOpenProc);
+            thread.IsBackground = true;
+            thread.Start();
         }
         private static void OnOpenProc()
         {
