@@ -11,13 +11,13 @@ public sealed class BrateNixUpdateable : Attribute
     private bool flagValue;
     private int numberValue;
     /// <summary>
-    /// Order is text, number, flag: c feeds C and b feeds B.
+    /// Order is text, number, flag: number feeds C and flag feeds B.
     /// </summary>
-    public BrateNixUpdateable(string a, int c, bool b)
+    public BrateNixUpdateable(string text, int number, bool flag)
     {
-        this.textValue = a;
-        this.numberValue = c;
-        this.flagValue = b;
+        this.textValue = text;
+        this.numberValue = number;
+        this.flagValue = flag;
     }
     public string A
     {
