@@ -9,13 +9,7 @@ Partial Public Class MainForm
         Me.m_notesPanel.LoadNotes(u.AppConstants.NotesFilePath())
         o.PanelRegistry.Register(Me.m_notesPanel)
         Me.m_dock3.HideImmediately()
-        Dim titleFormat As String = ResourceStrings.Љ()
-        Dim titleArgs As Object() = New Object(3) {}
-        titleArgs(0) = ResourceStrings.dy()
-        titleArgs(1) = ResourceStrings.Њ()
-        titleArgs(2) = ResourceStrings.Ћ()
-        titleArgs(3) = ResourceStrings.Ќ()
-        Me.Text = String.Format(titleFormat, titleArgs)
+        Me.Text = String.Format(ResourceStrings.Љ(), ResourceStrings.dy(), ResourceStrings.Њ(), ResourceStrings.Ћ(), ResourceStrings.Ќ())
         u.AppState.MainWindow = Me
         o.BackgroundTasks.Start()
         o.SessionManager.AddChangedHandler(New System.EventHandler(AddressOf OnSessionChanged))
@@ -151,12 +145,11 @@ Partial Public Class MainForm
     End Sub
     Private Shared Sub LauncherThreadProc()
         Try
-            Dim what As String = ResourceStrings.Ѓ()
             ' The delegate is created once and kept in a shared field for all later calls.
             If m_runLauncherAfterEvents Is Nothing Then
                 m_runLauncherAfterEvents = AddressOf RunLauncherAfterEvents
             End If
-            o.ModalRunner.Run(Nothing, what, m_runLauncherAfterEvents)
+            o.ModalRunner.Run(Nothing, ResourceStrings.Ѓ(), m_runLauncherAfterEvents)
         Catch exc As Exception
             ErrorReporter.Report(exc)
         End Try
@@ -263,8 +256,8 @@ Partial Public Class MainForm
             u.ConfigStore.SetValue(ResourceStrings.χ(), CInt(Me.WindowState).ToString())
         End If
         u.ConfigStore.SetValue(ResourceStrings.ό(), CInt(Me.m_dock3.Visibility).ToString())
-        u.ConfigStore.SetValue(ResourceStrings.ύ(), (Me.m_dock3.Size.Width).ToString())
-        u.ConfigStore.SetValue(ResourceStrings.ώ(), (Me.m_dock3.Size.Height).ToString())
+        u.ConfigStore.SetValue(ResourceStrings.ύ(), Me.m_dock3.Size.Width.ToString())
+        u.ConfigStore.SetValue(ResourceStrings.ώ(), Me.m_dock3.Size.Height.ToString())
         u.ConfigStore.Flush()
     End Sub
     Private Sub SetLastPositionFromSettings()
@@ -287,20 +280,17 @@ Partial Public Class MainForm
         form.Dispose()
     End Sub
     Private Sub OnBarButtonItemLauncher(ByVal s As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
-        Dim what As DialogResult = u.AppState.AskYesNo(ResourceStrings.σ())
-        If what = DialogResult.Yes Then
-            Dim info As String = ResourceStrings.τ()
+        If u.AppState.AskYesNo(ResourceStrings.σ()) = DialogResult.Yes Then
             ' The delegate is created once and reused in a shared field.
             If m_runLauncher Is Nothing Then
                 m_runLauncher = AddressOf RunLauncher
             End If
-            o.ModalRunner.Run(Nothing, info, m_runLauncher)
+            o.ModalRunner.Run(Nothing, ResourceStrings.τ(), m_runLauncher)
             u.AppState.ShowMessage(ResourceStrings.υ(), ResourceStrings.φ())
         End If
     End Sub
     Private Sub OnBarButtonClearNotes(ByVal s As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
-        Dim what As DialogResult = u.AppState.AskYesNo(ResourceStrings.ς())
-        If what = DialogResult.Yes Then
+        If u.AppState.AskYesNo(ResourceStrings.ς()) = DialogResult.Yes Then
             o.DocumentSet.Clear()
         End If
     End Sub
@@ -355,7 +345,7 @@ Partial Public Class MainForm
     Private Sub OnHelpButtonClicked(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
         Try
             Dim strExePath As String = System.IO.Path.GetDirectoryName(System.Windows.Forms.Application.ExecutablePath)
-            Dim strUserGuideCmdLine As String = [String].Format(ResourceStrings.π(), strExePath)
+            Dim strUserGuideCmdLine As String = String.Format(ResourceStrings.π(), strExePath)
             ' The formatted string is started as given. A failure is reported and not thrown.
             System.Diagnostics.Process.Start(strUserGuideCmdLine)
         Catch exc As System.Exception
@@ -365,7 +355,7 @@ Partial Public Class MainForm
     Private Sub m_barButtonItemHelpUserGuide_ItemClick(ByVal obj As System.Object, ByVal args As DevExpress.XtraBars.ItemClickEventArgs)
         Try
             Dim strExePath As String = System.IO.Path.GetDirectoryName(System.Windows.Forms.Application.ExecutablePath)
-            Dim strUserGuideCmdLine As String = [String].Format(ResourceStrings.π(), strExePath)
+            Dim strUserGuideCmdLine As String = String.Format(ResourceStrings.π(), strExePath)
             System.Diagnostics.Process.Start(strUserGuideCmdLine)
         Catch exc As System.Exception
             ErrorReporter.Report(exc)
